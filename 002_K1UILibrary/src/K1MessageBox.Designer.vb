@@ -5,6 +5,9 @@ Partial Class K1MessageBox
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
         MyBase.Dispose(disposing)
     End Sub
 
@@ -69,6 +72,7 @@ Partial Class K1MessageBox
         'lblMessage
         '
         Me.lblMessage.BackColor = System.Drawing.SystemColors.Control
+        Me.lblMessage.ContextMenuStrip = Me.ContextMenuStrip1
         Me.lblMessage.Dock = System.Windows.Forms.DockStyle.Top
         Me.lblMessage.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblMessage.ForeColor = System.Drawing.SystemColors.ControlText
@@ -138,7 +142,8 @@ Partial Class K1MessageBox
         Me.panDetails.CaptionStyle = K1UILibrary.WinForms.Containers.K1CaptionPanel.enumBorderStyle.DATA
         Me.panDetails.CollapseDirection = K1UILibrary.WinForms.Containers.K1CaptionPanel.enumDirection.UP
         Me.panDetails.CollapsedSize = New System.Drawing.Size(102, 19)
-        Me.panDetails.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.panDetails.Controls.Add(Me.panDetail)
+        Me.panDetails.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.panDetails.ExpandDirection = K1UILibrary.WinForms.Containers.K1CaptionPanel.enumDirection.UP
         Me.panDetails.ExpandedSize = New System.Drawing.Size(104, 23)
         Me.panDetails.Location = New System.Drawing.Point(0, 0)
@@ -154,6 +159,7 @@ Partial Class K1MessageBox
         'lblDetails
         '
         Me.lblDetails.BackColor = System.Drawing.SystemColors.Control
+        Me.lblDetails.ContextMenuStrip = Me.ContextMenuStrip1
         Me.lblDetails.Dock = System.Windows.Forms.DockStyle.Fill
         Me.lblDetails.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblDetails.ForeColor = System.Drawing.SystemColors.ControlText
@@ -178,7 +184,7 @@ Partial Class K1MessageBox
         'panDetail
         '
         Me.panDetail.Controls.Add(Me.panInnerDetails)
-        Me.panDetail.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.panDetail.Dock = System.Windows.Forms.DockStyle.Fill
         Me.panDetail.Location = New System.Drawing.Point(0, 23)
         Me.panDetail.Name = "panDetail"
         Me.panDetail.Padding = New System.Windows.Forms.Padding(4)
@@ -295,12 +301,14 @@ Partial Class K1MessageBox
         Me.BackColor = System.Drawing.SystemColors.Control
         Me.ClientSize = New System.Drawing.Size(314, 84)
         Me.Controls.Add(Me.panBody)
-        Me.Controls.Add(Me.panDetail)
-        Me.Controls.Add(Me.panButtons)
         Me.Controls.Add(Me.panDetails)
+        Me.Controls.Add(Me.panButtons)
+        Me.ContextMenuStrip = Me.ContextMenuStrip1
         Me.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.ForeColor = System.Drawing.Color.Black
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
         Me.Name = "K1MessageBox"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Message Box"

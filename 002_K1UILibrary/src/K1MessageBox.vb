@@ -14,6 +14,10 @@ Public Class K1MessageBox
         YESNO
         YESNOCANCEL
         CLOSE
+        ''' <summary>
+        ''' An error box: an OK button only.
+        ''' </summary>
+        ERR
     End Enum
 
     Public Enum enumMsgResult
@@ -84,6 +88,7 @@ Public Class K1MessageBox
 
         ' Add 1 X move/size box to the caption panel
         Me.panDetails.UtilityBoxes.Add(WinForms.Containers.K1CaptionPanel.enumUtilityBoxType.CLOSE)
+        Me.ShowButtons()
 
         ' Resize the dialog based on the message size
         If m_blnHasDetails = True Then
@@ -115,6 +120,17 @@ Public Class K1MessageBox
             Me.SetHeight(200)
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' The form modUI.K1MsgBox calls: the title is g_strAppTitle and the font GetFont().
+    ''' </summary>
+    Public Sub New(ByVal strText As String, _
+                   ByVal eType As enumMsgType, _
+                   ByVal strLogFile As String, _
+                   ByVal objAlign As System.Drawing.ContentAlignment, _
+                   ByVal strDetails As String)
+        Me.New(eType, strText, g_strAppTitle, strDetails, strLogFile, objAlign, GetFont())
     End Sub
 
 #Region "Code - Static method"
@@ -271,8 +287,37 @@ Public Class K1MessageBox
                                               objProposedSize, _
                                               objFormatFlags)
 
+        ' Expanded, the caption panel shows the details below its caption.
+        Me.panDetails.ExpandedSize = New Size(Me.panDetails.Width, Me.panDetails.CollapsedSize.Height + objNewSize.Height + Me.lblDetails.Padding.Vertical + Me.panDetail.Padding.Vertical + Me.panDetails.Padding.Vertical)
         Me.lblDetails.Height = objNewSize.Height
 
+    End Sub
+
+    ''' <summary>
+    ''' Shows the buttons of the message type; Enter answers with the first, Escape with Cancel
+    ''' (or with the only button).
+    ''' </summary>
+    Private Sub ShowButtons()
+        Dim blnOK As Boolean = (m_eType = enumMsgType.OK OrElse m_eType = enumMsgType.OKCANCEL OrElse m_eType = enumMsgType.ERR)
+        Dim blnYesNo As Boolean = (m_eType = enumMsgType.YESNO OrElse m_eType = enumMsgType.YESNOCANCEL)
+        Dim blnCancel As Boolean = (m_eType = enumMsgType.OKCANCEL OrElse m_eType = enumMsgType.YESNOCANCEL)
+        panOK.Visible = blnOK
+        panYes.Visible = blnYesNo
+        panNo.Visible = blnYesNo
+        panCancel.Visible = blnCancel
+        panClose.Visible = (m_eType = enumMsgType.CLOSE)
+        Me.AcceptButton = If(blnOK, btnOK, If(blnYesNo, btnYes, btnClose))
+        Me.CancelButton = If(blnCancel, btnCancel, If(blnYesNo, Nothing, Me.AcceptButton))
+    End Sub
+
+    ''' <summary>
+    ''' Appends the shown message to the log file, when one was given.
+    ''' </summary>
+    Private Sub WriteLog()
+        If Not String.IsNullOrEmpty(m_strLogFile) Then
+            System.IO.File.AppendAllText(m_strLogFile, Now.ToString("yyyy-MM-dd HH:mm:ss") & " " & Me.Text & ": " & m_strText & _
+                                         If(m_blnHasDetails, " (" & m_strDetails & ")", "") & ControlChars.NewLine)
+        End If
     End Sub
 
     Private Sub SetHeight(ByVal intHeight As Integer)
@@ -348,6 +393,7 @@ Public Class K1MessageBox
     Private Sub K1MessageBox_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         ' Expansion waits until the form is on screen so the animation and its height changes run
         ' on the visible dialog. The panel is hidden when there are no details.
+        Me.WriteLog()
         If Me.panDetails.Visible = True Then
             Me.panDetails.State = WinForms.Containers.K1CaptionPanel.enumSTATE.EXPANDED
         End If

@@ -28,6 +28,15 @@ Public Class K1TitleBar
     Private m_blnUseHelp As Boolean
     Private m_blnMoving As Boolean
     Private m_objTitleColor As Global.System.Drawing.Color
+    ''' <summary>
+    ''' Where the cursor and the form were when a drag of the bar began.
+    ''' </summary>
+    Private m_objDragCursor, m_objDragForm As Point
+    Private Delegate Sub delCrossThreadCall(ByVal objButton As Object)
+    ''' <summary>
+    ''' The form's bounds before a maximize the title bar made itself (empty otherwise).
+    ''' </summary>
+    Private m_objRestoreBounds As Rectangle
 #Region "Windows functions etc..."
     Private Declare Function ReleaseCapture Lib "user32" () As Integer
 
@@ -40,32 +49,52 @@ Public Class K1TitleBar
 #End Region
 
 
-    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        ' This closes the form only if UseClose or EnableClose last set the flag true.
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
+        ' This asks the form to close (CloseClicked) only if UseClose or EnableClose last set the
+        ' flag true.
         If m_blnUseClose Then
-            Me.ParentForm.Close()
+            RaiseEvent CloseClicked()
         End If
     End Sub
-    Private Sub btnMaximize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnMaximize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMaximize.Click
         If m_blnUseMaximize Then
-            Me.ParentForm.WindowState = FormWindowState.Maximized
+            ' The form takes the screen's working area itself: Mono's X11 backend neither reports
+            ' WindowState.Maximized nor restores from it (nor, without a window manager, applies it).
+            m_objRestoreBounds = Me.ParentForm.Bounds
+            Me.ParentForm.Bounds = Screen.FromControl(Me.ParentForm).WorkingArea
+            AdjustForWindowsState()
         End If
     End Sub
-    Private Sub btnNormalize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnNormalize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNormalize.Click
         Me.ParentForm.WindowState = FormWindowState.Normal
+        If Not m_objRestoreBounds.IsEmpty Then
+            Me.ParentForm.Bounds = m_objRestoreBounds
+            m_objRestoreBounds = Rectangle.Empty
+        End If
+        AdjustForWindowsState()
     End Sub
-    Private Sub btnMinimize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+    ''' <summary>
+    ''' The form's window state, Maximized too when the title bar maximized it itself.
+    ''' </summary>
+    Private Function GetWindowState() As FormWindowState
+        If Not m_objRestoreBounds.IsEmpty AndAlso Me.ParentForm.WindowState = FormWindowState.Normal Then
+            Return FormWindowState.Maximized
+        End If
+        Return Me.ParentForm.WindowState
+    End Function
+    Private Sub btnMinimize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMinimize.Click
         If m_blnUseMinimize Then
             Me.ParentForm.WindowState = FormWindowState.Minimized
         End If
     End Sub
-    Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
         If m_blnUseHelp Then
             RaiseEvent HelpClicked()
         End If
     End Sub
 
-    Private Sub ucTitleBar_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ucTitleBar_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         AdjustForWindowsState()
     End Sub
 
@@ -76,7 +105,7 @@ Public Class K1TitleBar
     Private Sub AdjustForWindowsState()
         'Here we check the windows state so we can turn off or on the minimize, maximize, help, and restore icons'
         With MyBase.ParentForm
-            Select Case .WindowState
+            Select Case GetWindowState()
                 ' Disabling the label stops drags that start from it while the form is maximized.
                 Case FormWindowState.Maximized
                     ' With maximize off, the restore button's visibility is left as it was.
@@ -115,19 +144,37 @@ Public Class K1TitleBar
     End Sub
 
 
-    Private Sub TitleBar_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub TitleBar_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
         If e.Button = MouseButtons.Left Then
             m_blnMoving = True
-            Call ReleaseCapture()
-            'posts a message from the window system so clicking on the titlebar, which is otherwise not part
-            'of the window's client area, will drag the window even though it's not borderless
-            Call SendMessage(Me.ParentForm.Handle.ToInt32, WM_NCLBUTTONDOWN, HT_CAPTION, 0)
+            'clicking on the titlebar, which is otherwise not part of the window's client area,
+            'drags the window: the move follows the mouse in TitleBar_MouseMove
+            StartMove()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Managed move in place of ReleaseCapture and WM_NCLBUTTONDOWN/HT_CAPTION (user32), which
+    ''' Mono does not have: the form follows the cursor while the left button is held.
+    ''' </summary>
+    Private Sub StartMove()
+        m_objDragCursor = Cursor.Position
+        m_objDragForm = Me.ParentForm.Location
+    End Sub
+
+    Private Sub TitleBar_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove, lblTitle.MouseMove, panIcon.MouseMove, FlowLayoutPanel1.MouseMove
+        If m_blnMoving AndAlso e.Button = MouseButtons.Left AndAlso GetWindowState() = FormWindowState.Normal Then
+            Me.ParentForm.Location = New Point(m_objDragForm.X + Cursor.Position.X - m_objDragCursor.X, m_objDragForm.Y + Cursor.Position.Y - m_objDragCursor.Y)
+        End If
+    End Sub
+
+    Private Sub TitleBar_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp, lblTitle.MouseUp, panIcon.MouseUp, FlowLayoutPanel1.MouseUp
+        m_blnMoving = False
     End Sub
     Private Sub lblTitle_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' This only toggles between Normal and Maximized, and only while maximize is in use. A
         ' minimized form is left alone.
-        Select Case Me.ParentForm.WindowState
+        Select Case GetWindowState()
             Case FormWindowState.Normal
                 If Me.m_blnUseMaximize Then
                     Me.PerformMaximizeClick()
@@ -148,26 +195,22 @@ Public Class K1TitleBar
         If e.Button = MouseButtons.Left Then
             ' WindowMoving reports this flag.
             m_blnMoving = True
-            ' The label holds the mouse capture from this press. Releasing it first lets the
-            ' system move loop take the mouse.
-            Call ReleaseCapture()
-            Call SendMessage(Me.ParentForm.Handle.ToInt32, WM_NCLBUTTONDOWN, HT_CAPTION, 0)
+            ' The label holds the mouse capture from this press, so it gets the moves.
+            StartMove()
         End If
     End Sub
 
     Private Sub panIcon_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles panIcon.MouseDown
         If e.Button = MouseButtons.Left Then
             m_blnMoving = True
-            Call ReleaseCapture()
-            Call SendMessage(Me.ParentForm.Handle.ToInt32, WM_NCLBUTTONDOWN, HT_CAPTION, 0)
+            StartMove()
         End If
     End Sub
 
     Private Sub FlowLayoutPanel1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles FlowLayoutPanel1.MouseDown
         If e.Button = MouseButtons.Left Then
             m_blnMoving = True
-            Call ReleaseCapture()
-            Call SendMessage(Me.ParentForm.Handle.ToInt32, WM_NCLBUTTONDOWN, HT_CAPTION, 0)
+            StartMove()
         End If
     End Sub
 
@@ -176,13 +219,13 @@ Public Class K1TitleBar
     ''' clsTitleLabel.
     ''' </summary>
     Private Sub lblTitle_SuperDoubleClick() Handles lblTitle.SuperDoubleClick
-        If Me.ParentForm.WindowState = FormWindowState.Normal Then
+        If GetWindowState() = FormWindowState.Normal Then
             If Me.m_blnUseMaximize Then
                 Me.PerformMaximizeClick()
             Else
                 Exit Sub
             End If
-        ElseIf Me.ParentForm.WindowState = FormWindowState.Maximized Then
+        ElseIf GetWindowState() = FormWindowState.Maximized Then
             If Me.m_blnUseMaximize Then
                 Me.PerformNormalizeClick()
             Else
@@ -205,6 +248,16 @@ Public Class K1TitleBar
     Public Sub InvokePerformClick(ByVal objButton As K1ImageButton)
         Dim objParentForm As Form = Me.ParentForm
         objParentForm.BeginInvoke(New delCrossThreadCall(AddressOf NmPerformClick), New Object() {objButton})
+    End Sub
+    ''' <summary>
+    ''' Runs on the form's thread for InvokePerformClick.
+    ''' </summary>
+    Private Sub NmPerformClick(ByVal objButton As Object)
+        If TypeOf objButton Is K1ImageButton Then
+            DirectCast(objButton, K1ImageButton).PerformClick()
+        Else
+            DirectCast(objButton, System.Windows.Forms.Button).PerformClick()
+        End If
     End Sub
     ''' <summary>
     ''' Each Perform method runs the same check as its button. It does nothing while the matching
@@ -294,11 +347,12 @@ Public Class K1TitleBar
             Return m_blnUseMaximize
         End Get
         Set(ByVal value As Boolean)
-            ' Both maximize and restore become visible here. AdjustForWindowsState is not called,
-            ' so one of them stays wrongly shown until it next runs.
+            ' Both maximize and restore become visible here; on a form, AdjustForWindowsState
+            ' then keeps only the one that fits the window state.
             m_blnUseMaximize = value
             btnMaximize.Visible = m_blnUseMaximize
             btnNormalize.Visible = m_blnUseMaximize
+            If Me.ParentForm IsNot Nothing Then AdjustForWindowsState()
         End Set
     End Property
     Public Property UseHelp() As Boolean
@@ -343,8 +397,11 @@ Public Class K1TitleBar
         End Get
         Set(ByVal value As String)
             lblTitle.Text = value
-            ' The form's Text is kept equal to the label, so the taskbar shows the same title.
-            Me.ParentForm.Text = value
+            ' The form's Text is kept equal to the label, so the taskbar shows the same title. It
+            ' is set only when it differs, so a form whose Text sets TitleText does not loop.
+            If Me.ParentForm IsNot Nothing AndAlso Me.ParentForm.Text <> value Then
+                Me.ParentForm.Text = value
+            End If
         End Set
     End Property
     Public Property TitleLocation() As enumTitleLocation
@@ -353,6 +410,7 @@ Public Class K1TitleBar
         End Get
         Set(ByVal value As enumTitleLocation)
             m_eTitleLocation = value
+            lblTitle.TextAlign = If(value = enumTitleLocation.MIDDLE, ContentAlignment.MiddleCenter, ContentAlignment.MiddleLeft)
         End Set
     End Property
 

@@ -8,12 +8,14 @@ Public Class clsTitleLabel
     Public Event SuperDoubleClick()
     ''' <summary>
     ''' A non-client double-click is swallowed here and raised as SuperDoubleClick instead, so the
-    ''' base label never gets its own handling of it.
+    ''' base label never gets its own handling of it. A label has no non-client area under Mono,
+    ''' so the client double-click is taken the same way.
     ''' </summary>
     Protected Overloads Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         Const WM_NCLBUTTONDBLCLK As Int32 = &HA3
+        Const WM_LBUTTONDBLCLK As Int32 = &H203
         Select Case m.Msg
-            Case WM_NCLBUTTONDBLCLK
+            Case WM_NCLBUTTONDBLCLK, WM_LBUTTONDBLCLK
                 RaiseEvent SuperDoubleClick()
             Case Else
                 MyBase.WndProc(m)

@@ -32,8 +32,11 @@ Public Module modUI
     ' Use of default constructor will generate a compile error if overload incorrect object.
 
     Dim m_objMsgBox As New K1MessageBox(strMessage, eType, strLogFile, objAlign, strDetails)
-    ' ShowDialog blocks until the box closes; its DialogResult is cast straight to enumMsgResult.
-    Return CType(m_objMsgBox.ShowDialog, K1MessageBox.enumMsgResult)
+    ' ShowDialog blocks until the box closes; the answer is the button the box recorded, or its
+    ' DialogResult when it was closed without one.
+    Dim eDialogResult As DialogResult = m_objMsgBox.ShowDialog
+    If m_objMsgBox.Result = 0 Then Return CType(eDialogResult, K1MessageBox.enumMsgResult)
+    Return m_objMsgBox.Result
   End Function
 
   Public Function K1MsgBox(ByVal strMessage As String, ByVal eType As K1MessageBox.enumMsgType, ByVal strTitle As String, ByVal strLogFile As String, ByVal objAlign As System.Drawing.ContentAlignment, Optional ByVal strDetails As String = Nothing) As K1MessageBox.enumMsgResult
@@ -44,7 +47,28 @@ Public Module modUI
     Dim m_objMsgBox As New K1MessageBox(strMessage, eType, strLogFile, objAlign, strDetails)
     ' Unlike the other overload, this one sets the caption before showing.
     m_objMsgBox.Text = strTitle
-    Return CType(m_objMsgBox.ShowDialog, K1MessageBox.enumMsgResult)
+    Dim eDialogResult As DialogResult = m_objMsgBox.ShowDialog
+    If m_objMsgBox.Result = 0 Then Return CType(eDialogResult, K1MessageBox.enumMsgResult)
+    Return m_objMsgBox.Result
+  End Function
+
+  ''' <summary>
+  ''' The message-box font: g_objMessageBoxFont when set, else the one K1MessageBox is designed with.
+  ''' </summary>
+  Public Function GetFont() As Font
+    If g_objMessageBoxFont Is Nothing Then Return New Font("Tahoma", 9.0!)
+    Return g_objMessageBoxFont
+  End Function
+
+  ''' <summary>
+  ''' A SolidBrush of objColor1, or for Gradient a LinearGradientBrush from objColor1 to objColor2
+  ''' over objRect; an empty rectangle, which a gradient brush refuses, gets the solid brush.
+  ''' </summary>
+  Public Function GetPaintBrush(ByVal eBrushType As BrushType, ByVal objRect As Rectangle, ByVal objColor1 As Color, ByVal objColor2 As Color, ByVal eMode As LinearGradientMode) As Brush
+    If eBrushType = BrushType.Gradient AndAlso objRect.Width > 0 AndAlso objRect.Height > 0 Then
+      Return New LinearGradientBrush(objRect, objColor1, objColor2, eMode)
+    End If
+    Return New SolidBrush(objColor1)
   End Function
 
   ''' <summary>
@@ -96,16 +120,16 @@ Public Module modUI
   Private Const WM_SETREDRAW As Integer = &HB
 
   ''' <summary>
-  ''' Reading Handle creates the window if it does not exist yet. Pair with UnfreezeControl.
-  ''' Re-enabling redraw does not repaint by itself, so call Invalidate or Refresh to show changes
-  ''' made while frozen.
+  ''' Suspends the control's layout (managed code in place of WM_SETREDRAW, which Mono does not
+  ''' have). Pair with UnfreezeControl, which lays out and repaints the changes made while frozen.
   ''' </summary>
   Public Sub FreezeControl(ByVal objControl As System.Windows.Forms.Control)
-    SendMessage(objControl.Handle, WM_SETREDRAW, IntPtr.Zero, IntPtr.Zero)
+    objControl.SuspendLayout()
   End Sub
 
   Public Sub UnfreezeControl(ByVal objControl As Windows.Forms.Control)
-    SendMessage(objControl.Handle, WM_SETREDRAW, New IntPtr(1), IntPtr.Zero)
+    objControl.ResumeLayout(True)
+    objControl.Invalidate()
   End Sub
 
 End Module

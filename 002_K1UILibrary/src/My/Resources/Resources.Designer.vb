@@ -17,14 +17,20 @@ Namespace My.Resources
         <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
         Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
             Get
+                If Object.ReferenceEquals(resourceMan, Nothing) Then
+                    resourceMan = New Global.System.Resources.ResourceManager("K1UILibrary.Resources", GetType(Resources).Assembly)
+                End If
+                Return resourceMan
             End Get
         End Property
         
         <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
         Friend Property Culture() As Global.System.Globalization.CultureInfo
             Get
+                Return resourceCulture
             End Get
             Set
+                resourceCulture = value
             End Set
         End Property
         
@@ -95,6 +101,7 @@ Namespace My.Resources
         
         Friend ReadOnly Property Close() As System.Drawing.Bitmap
             Get
+                Return CType(ResourceManager.GetObject("Close", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -105,6 +112,7 @@ Namespace My.Resources
         
         Friend ReadOnly Property CloseOver() As System.Drawing.Bitmap
             Get
+                Return CType(ResourceManager.GetObject("CloseOver", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -170,11 +178,13 @@ Namespace My.Resources
         
         Friend ReadOnly Property Help() As System.Drawing.Bitmap
             Get
+                Return CType(ResourceManager.GetObject("Help", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property HelpOver() As System.Drawing.Bitmap
             Get
+                Return CType(ResourceManager.GetObject("HelpOver", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -225,21 +235,25 @@ Namespace My.Resources
         
         Friend ReadOnly Property Maximize() As System.Drawing.Bitmap
             Get
+                Return CType(ResourceManager.GetObject("Maximize", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property MaximizeOver() As System.Drawing.Bitmap
             Get
+                Return CType(ResourceManager.GetObject("MaximizeOver", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property Minimize() As System.Drawing.Bitmap
             Get
+                Return CType(ResourceManager.GetObject("Minimize", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property MinimizeOver() As System.Drawing.Bitmap
             Get
+                Return CType(ResourceManager.GetObject("MinimizeOver", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -265,11 +279,13 @@ Namespace My.Resources
         
         Friend ReadOnly Property Normalize() As System.Drawing.Bitmap
             Get
+                Return CType(ResourceManager.GetObject("Normalize", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
         Friend ReadOnly Property NormalizeOver() As System.Drawing.Bitmap
             Get
+                Return CType(ResourceManager.GetObject("NormalizeOver", resourceCulture), System.Drawing.Bitmap)
             End Get
         End Property
         
@@ -1020,6 +1036,24 @@ Namespace My.Resources
         
         Friend ReadOnly Property wiz_24x24() As System.Drawing.Bitmap
             Get
+            End Get
+        End Property
+        
+        Friend ReadOnly Property TB_Base() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("TB_Base", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property WizardArrowLeft16() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("WizardArrowLeft16", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property WizardIcon16() As System.Drawing.Icon
+            Get
+                Return CType(ResourceManager.GetObject("WizardIcon16", resourceCulture), System.Drawing.Icon)
             End Get
         End Property
     End Module

@@ -5,6 +5,10 @@ Partial Class K1BaseForm
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
     End Sub
 
     Private components As System.ComponentModel.IContainer
@@ -12,6 +16,27 @@ Partial Class K1BaseForm
     'Required by the Windows Form Designer
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         components = New System.ComponentModel.Container
+        Me.K1TitleBar1 = New K1UILibrary.K1TitleBar
+        Me.SuspendLayout()
+        '
+        'K1TitleBar1
+        '
+        Me.K1TitleBar1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.K1TitleBar1.Location = New System.Drawing.Point(0, 0)
+        Me.K1TitleBar1.Name = "K1TitleBar1"
+        Me.K1TitleBar1.Size = New System.Drawing.Size(300, 22)
+        Me.K1TitleBar1.TabIndex = 0
+        '
+        'K1BaseForm
+        '
+        Me.ClientSize = New System.Drawing.Size(300, 200)
+        Me.Controls.Add(Me.K1TitleBar1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.KeyPreview = True
+        Me.Name = "K1BaseForm"
+        Me.BorderColor = System.Drawing.Color.Transparent
+        Me.BrushType = modUI.BrushType.Gradient
+        Me.ResumeLayout(False)
 
     End Sub
 
