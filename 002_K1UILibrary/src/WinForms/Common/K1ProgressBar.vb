@@ -67,6 +67,12 @@ Namespace WinForms.Common
         Private m_intMinValue As Integer
         Private m_intMaxValue As Integer
         Private m_intStep As Integer
+        Private m_intValue As Integer
+        Private m_blnForceMinimumValue As Boolean
+        Private m_blnShowVisualProgressValues As Boolean
+        Private m_sngWaveAmplitude As Single
+        Private m_sngWaveFrequency As Single
+        Private m_sngWaveSpeed As Single
         Private m_blnIsGradient As Boolean
         Private m_objColour2 As Color
 
@@ -95,6 +101,12 @@ Namespace WinForms.Common
             MyBase.New()
             ' The timer is created disabled. It runs only after StartTimer or an Enabled change.
             m_objTimer = New Timer()
+            ' A new bar draws 10-pixel shapes 2 apart and moves one shape a step within 0..100.
+            m_intShapeWidth = 10
+            m_intShapeHeight = 10
+            m_intShapeSpacing = 2
+            m_intMaxValue = 100
+            m_intStep = 1
         End Sub
 
         Public Sub New(ByVal eType As enumProgressBarType)
@@ -263,6 +275,8 @@ Namespace WinForms.Common
             End Get
             Set(ByVal value As enumDirectionType)
                 m_eDirection = value
+                ' m_eMotion is the way the shapes go now; BOTH starts left to right.
+                m_eMotion = If(value = enumDirectionType.BOTH, enumDirectionType.LEFT_TO_RIGHT, value)
             End Set
         End Property
 
@@ -289,10 +303,11 @@ Namespace WinForms.Common
         <System.ComponentModel.Category("Behavior")> _
         Public Property Value() As Integer
             Get
-                Return m_intStep
+                Return m_intValue
             End Get
             Set(ByVal value As Integer)
-                m_intStep = value
+                m_intValue = value
+                Invalidate()
             End Set
         End Property
 
@@ -309,6 +324,76 @@ Namespace WinForms.Common
             End Set
         End Property
 
+        ''' <summary>
+        ''' When True, InitColoredProgressBar puts Value back to Minimum; when False it keeps Value,
+        ''' moved into the new range.
+        ''' </summary>
+        <System.ComponentModel.Category("Behavior")> _
+        Public Property ForceMinimumValue() As Boolean
+            Get
+                Return m_blnForceMinimumValue
+            End Get
+            Set(ByVal value As Boolean)
+                m_blnForceMinimumValue = value
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' When True, the bar writes "Value / Maximum" over itself in ForeColor.
+        ''' </summary>
+        <System.ComponentModel.Category("Appearance")> _
+        Public Property ShowVisualProgressValues() As Boolean
+            Get
+                Return m_blnShowVisualProgressValues
+            End Get
+            Set(ByVal value As Boolean)
+                m_blnShowVisualProgressValues = value
+                Invalidate()
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Height of the wave the shapes ride on, as a part of the bar's height (0 keeps them top aligned).
+        ''' </summary>
+        <System.ComponentModel.Category("Appearance")> _
+        Public Property WaveAmplitude() As Single
+            Get
+                Return m_sngWaveAmplitude
+            End Get
+            Set(ByVal value As Single)
+                m_sngWaveAmplitude = value
+                Invalidate()
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Number of waves across the width of the bar.
+        ''' </summary>
+        <System.ComponentModel.Category("Appearance")> _
+        Public Property WaveFrequency() As Single
+            Get
+                Return m_sngWaveFrequency
+            End Get
+            Set(ByVal value As Single)
+                m_sngWaveFrequency = value
+                Invalidate()
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Speed of the wave in radians a second; it moves as the bar repaints.
+        ''' </summary>
+        <System.ComponentModel.Category("Appearance")> _
+        Public Property WaveSpeed() As Single
+            Get
+                Return m_sngWaveSpeed
+            End Get
+            Set(ByVal value As Single)
+                m_sngWaveSpeed = value
+                Invalidate()
+            End Set
+        End Property
+
 #End Region
 
 #End Region
@@ -321,15 +406,18 @@ Namespace WinForms.Common
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             'draw back ground color
             e.Graphics.FillRectangle(New SolidBrush(BackColor), ClientRectangle)
-            ' Shapes are drawn only when ShapeWidth is 0. INCREMENTAL takes the step-by-step path;
+            ' Shapes are drawn only when ShapeWidth is not 0. INCREMENTAL takes the step-by-step path;
             ' any other type value, including the 0 left by the parameterless constructor, takes
             ' the progressive path.
-            If ShapeWidth = 0 Then
+            If ShapeWidth <> 0 Then
                 If (Me.m_eType = enumProgressBarType.INCREMENTAL) Then
                     DrawIncrementalBar(e.Graphics)
                 Else
                     DrawProgressiveBar(e.Graphics)
                 End If
+            End If
+            If m_blnShowVisualProgressValues Then
+                TextRenderer.DrawText(e.Graphics, Value & " / " & Maximum, Font, ClientRectangle, ForeColor)
             End If
 
         End Sub
@@ -352,9 +440,8 @@ Namespace WinForms.Common
             intCurrentValue = Value()
             objColor = ForeColor
 
-            ' A zero Value leaves only the background. A negative Value also draws nothing,
-            ' because the For loops run zero times.
-            If intCurrentValue = 0 Then
+            ' A zero or negative Value leaves only the background.
+            If intCurrentValue <= 0 Then
 
                 'draw and no shapes required
 
@@ -396,7 +483,7 @@ Namespace WinForms.Common
                         'draw out the required number of rectangles
                         For i = 1 To intCurrentValue
 
-                            ' Shapes are always top aligned, with Y fixed at 0.
+                            ' Shapes are top aligned unless WaveAmplitude lifts them onto a wave.
                             objPoint = CalculateItemPosition(i)
                             DrawShape(objGraphic, Me.m_eShapeToDraw, objPoint.X, objPoint.Y, ShapeWidth(), ShapeHeight(), objColor)
                         Next
@@ -413,6 +500,14 @@ Namespace WinForms.Common
                             DrawShape(objGraphic, Me.m_eShapeToDraw, objPoint.X, objPoint.Y, ShapeWidth(), objColor)
                         Next
 
+                    Case enumElementStyle.SOLID
+                        'one block over the places of the first Value shapes
+                        objGraphic.FillRectangle(New SolidBrush(objColor), Rectangle.Union(New Rectangle(CalculateItemPosition(1), New Size(ShapeWidth, ShapeHeight)), New Rectangle(CalculateItemPosition(intCurrentValue), New Size(ShapeWidth, ShapeHeight))))
+
+                    Case enumElementStyle.SLIDER
+                        'only the shape at Value
+                        objPoint = CalculateItemPosition(intCurrentValue)
+                        DrawShape(objGraphic, Me.m_eShapeToDraw, objPoint.X, objPoint.Y, ShapeWidth(), ShapeHeight(), objColor)
 
                 End Select
             End If
@@ -422,18 +517,44 @@ Namespace WinForms.Common
         '     Draws the shape associated with the index and the previous shape down from that
         '     index.
         Private Sub DrawProgressiveBar(ByVal objGraphic As Graphics)
+            Dim objPoint As Point
+            Dim i As Integer
 
+            For i = Math.Max(1, m_intCurrentActiveItem - 1) To m_intCurrentActiveItem
+                objPoint = CalculateItemPosition(i)
+                If m_eShapeToDraw = enumElementStyle.SQUARE OrElse m_eShapeToDraw = enumElementStyle.CIRCLE Then
+                    DrawShape(objGraphic, m_eShapeToDraw, objPoint.X, objPoint.Y, ShapeWidth, ForeColor)
+                Else
+                    DrawShape(objGraphic, m_eShapeToDraw, objPoint.X, objPoint.Y, ShapeWidth, ShapeHeight, ForeColor)
+                End If
+            Next
         End Sub
+
+        ''' <summary>
+        ''' Left X of shape intIndex (from 1), counted from the left edge: SIZE_INCR into slot
+        ''' intIndex - 1, a slot being ShapeSpacing + ShapeWidth + 2 * SIZE_INCR wide as in the shape count.
+        ''' </summary>
+        Private Function CalculateXPosition(ByVal intIndex As Integer) As Integer
+            Return SIZE_INCR + (intIndex - 1) * (ShapeSpacing + ShapeWidth + (2 * SIZE_INCR))
+        End Function
+
+        ''' <summary>
+        ''' Top Y of a shape at intX on the wave of WaveAmplitude, WaveFrequency and WaveSpeed.
+        ''' </summary>
+        Private Function CalculateYPosition(ByVal intX As Integer) As Integer
+            Return CInt(m_sngWaveAmplitude * Height * (1 + Math.Sin(2 * Math.PI * m_sngWaveFrequency * intX / Math.Max(1, Width) - m_sngWaveSpeed * Environment.TickCount / 1000.0)))
+        End Function
 
         'This will return the point where the shape with the given index is drawn
         Private Function CalculateItemPosition(ByVal intIndex As Integer) As Point
             Dim objPoint As Point
 
-            If Me.m_eDirection = enumDirectionType.LEFT_TO_RIGHT Then
+            If Me.m_eMotion = enumDirectionType.LEFT_TO_RIGHT Then
                 objPoint = New Point(CalculateXPosition(intIndex), 0)
             Else
-                objPoint = New Point(CalculateXPosition(intIndex), 0)
+                objPoint = New Point(Width - CalculateXPosition(intIndex) - ShapeWidth, 0)
             End If
+            objPoint.Y = CalculateYPosition(objPoint.X)
 
             Return objPoint
 
@@ -450,42 +571,42 @@ Namespace WinForms.Common
                     objGraphics.FillRectangle(New SolidBrush(colour), New Rectangle(intPointX, intPointY, intSize, intSize))
 
                 Case enumElementStyle.CIRCLE
-                    objGraphics.FillEllipse(New SolidBrush(Color.Beige), New Rectangle(intPointX, intPointY, intSize, intSize))
+                    objGraphics.FillEllipse(New SolidBrush(colour), New Rectangle(intPointX, intPointY, intSize, intSize))
             End Select
         End Sub
 
         ''' <summary>
-        ''' Width and height overload: only RECTANGLE and CIRCLE produce output.
+        ''' Width and height overload: CIRCLE, and a rectangle for RECTANGLE, SLIDER and SOLID.
         ''' </summary>
         Private Sub DrawShape(ByVal objGraphics As Graphics, ByVal eShape As enumElementStyle, ByVal intPointX As Integer, ByVal intPointY As Integer, ByVal intWidth As Integer, ByVal intHeight As Integer, ByVal colour As Color)
             Select Case eShape
-                Case enumElementStyle.RECTANGLE
+                Case enumElementStyle.RECTANGLE, enumElementStyle.SLIDER, enumElementStyle.SOLID
 
                     objGraphics.FillRectangle(New SolidBrush(colour), New Rectangle(intPointX, intPointY, intWidth, intHeight))
 
                 Case enumElementStyle.CIRCLE
-                    objGraphics.FillEllipse(New SolidBrush(Color.Beige), New Rectangle(intPointX, intPointY, intWidth, intHeight))
+                    objGraphics.FillEllipse(New SolidBrush(colour), New Rectangle(intPointX, intPointY, intWidth, intHeight))
             End Select
         End Sub
 
         Private Sub m_objTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_objTimer.Tick
 
 
-            ' The index only grows and StartTimer does not reset it. Once it reaches ShapeCount,
-            ' every tick just disables the timer again.
+            ' Once the index reaches ShapeCount the shapes start again from the first place, going
+            ' back the other way when Motion is BOTH.
             If m_intCurrentActiveItem >= m_intShapeCount Then
 
-                'no point adding anymore items
-                If (m_objTimer IsNot Nothing) Then m_objTimer.Enabled = False
-                Exit Sub
+                m_intCurrentActiveItem = 0
+                If m_eDirection = enumDirectionType.BOTH Then
+                    m_eMotion = If(m_eMotion = enumDirectionType.LEFT_TO_RIGHT, enumDirectionType.RIGHT_TO_LEFT, enumDirectionType.LEFT_TO_RIGHT)
+                End If
             End If
 
             ' Advance before invalidating so the repaint targets the newly reached item.
             m_intCurrentActiveItem += 1
 
-            'determine which item is the next that requires drawing
-
-            Invalidate(CalcItemRectangle(m_intCurrentActiveItem))
+            ' The whole bar repaints, so the shape left behind is cleared.
+            Invalidate()
         End Sub
 
         ' Summary:
@@ -530,11 +651,7 @@ Namespace WinForms.Common
             MyBase.OnEnabledChanged(e)
 
             If (m_objTimer IsNot Nothing) Then
-                If m_objTimer.Enabled Then
-                    m_objTimer.Enabled = False
-                Else
-                    m_objTimer.Enabled = True
-                End If
+                m_objTimer.Enabled = Me.Enabled
             End If
         End Sub
 
@@ -542,21 +659,45 @@ Namespace WinForms.Common
         '     Advances each shape by the specified amount.
 
         Public Sub Increment(ByVal value As Integer)
+            Me.Value = Math.Min(Maximum, Math.Max(Minimum, Me.Value + value))
+        End Sub
 
+        ''' <summary>
+        ''' Advances Value by intValue as Increment does and keeps strMessage as the bar's Text.
+        ''' </summary>
+        Public Sub Increment(ByVal intValue As Integer, ByVal strMessage As String)
+            Me.Text = strMessage
+            Increment(intValue)
+        End Sub
 
+        ''' <summary>
+        ''' Sets the range to intMinimum..intMaximum. blnForceMinimumValue (kept as ForceMinimumValue)
+        ''' puts Value back to Minimum; otherwise Value is moved into the new range.
+        ''' </summary>
+        Public Sub InitColoredProgressBar(ByVal intMinimum As Integer, ByVal intMaximum As Integer, ByVal blnForceMinimumValue As Boolean)
+            m_intMinValue = intMinimum
+            m_intMaxValue = intMaximum
+            m_blnForceMinimumValue = blnForceMinimumValue
+            If m_blnForceMinimumValue Then
+                Value = intMinimum
+            Else
+                Increment(0)
+            End If
         End Sub
 
         ' Summary:
         '     Advances each shape by the shape step count
         Public Sub PerformStep()
-
+            Increment([Step])
         End Sub
 
         ' Summary:
         '     Restart animation timer.
         Public Sub StartTimer()
-            ' Recount first so the interval reflects the current CycleSpeed.
+            ' Recount first so the interval reflects the current CycleSpeed; the shapes start again
+            ' from the first place.
             Me.RecalcCountAndInterval()
+            m_intCurrentActiveItem = 0
             If (m_objTimer IsNot Nothing) Then m_objTimer.Enabled = True
 
         End Sub

@@ -30,9 +30,9 @@ Namespace WinForms.Wizards.CommonSteps
             'K1ProgressBar1
             '
             Me.K1ProgressBar1.ForceMinimumValue = False
-            Me.K1ProgressBar1.K1Color = System.Drawing.Color.Empty
-            Me.K1ProgressBar1.K1Color2 = System.Drawing.Color.Empty
-            Me.K1ProgressBar1.K1Mode = K1UILibrary.WinForms.Common.K1ProgressBar.enumProgressBarType.K1LoadingBar
+            Me.K1ProgressBar1.ForeColor = System.Drawing.Color.Empty
+            Me.K1ProgressBar1.ForeColor2 = System.Drawing.Color.Empty
+            Me.K1ProgressBar1.ProgressBarType = K1UILibrary.WinForms.Common.K1ProgressBar.enumProgressBarType.INCREMENTAL
             Me.K1ProgressBar1.Location = New System.Drawing.Point(3, 32)
             Me.K1ProgressBar1.Margin = New System.Windows.Forms.Padding(0)
             Me.K1ProgressBar1.Maximum = 64

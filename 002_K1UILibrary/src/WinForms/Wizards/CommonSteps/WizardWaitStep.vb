@@ -18,7 +18,7 @@ Namespace WinForms.Wizards.CommonSteps
         Public Sub New()
             ' The parameterless form defaults to marquee mode, replacing the loading-bar mode set
             ' by the designer.
-            Me.New(K1UILibrary.WinForms.Common.K1ProgressBar.enumProgressBarType.K1_MARQUEE)
+            Me.New(K1UILibrary.WinForms.Common.K1ProgressBar.enumProgressBarType.PROGRESSIVE)
         End Sub
 
         Public Sub New(ByVal eProgressBarType As K1UILibrary.WinForms.Common.K1ProgressBar.enumProgressBarType)
@@ -36,7 +36,7 @@ Namespace WinForms.Wizards.CommonSteps
 
             ' This must follow InitializeComponent, which creates the bar and sets the designer's
             ' mode first.
-            Me.K1ProgressBar1.K1Mode = eProgressBarType
+            Me.K1ProgressBar1.ProgressBarType = eProgressBarType
         End Sub
 
 #End Region
