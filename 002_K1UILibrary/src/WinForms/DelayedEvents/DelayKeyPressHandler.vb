@@ -35,7 +35,9 @@ Namespace WinForms.DelayedEvents
 
         Public Sub DelayCall(ByVal objSender As Object, ByVal objEventArgs As KeyPressEventArgs)
             ' Control keys such as Backspace are appended as their raw character; a Nothing buffer
-            ' concatenates as an empty string.
+            ' concatenates as an empty string. A key that comes after the delayed event has fired
+            ' (timer stopped) starts a new burst with an empty buffer.
+            If Not m_objTimer.Enabled Then m_strInput = Nothing
             m_strInput += objEventArgs.KeyChar.ToString
             MyBase.DelayCall(objSender, EventArgs.Empty)
         End Sub
