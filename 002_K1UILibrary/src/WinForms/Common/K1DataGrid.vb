@@ -157,14 +157,13 @@ Namespace WinForms.Common
     Private m_blnMatchDelayKeyPress As Boolean
     Private m_strDelayKeyPressMember As String
     ''' <summary>
-    ''' The constructor never sets this field, so it is 0 until KeyPressDelay is assigned. The
-    ''' DefaultValue(500) attribute on the property does not initialise it.
+    ''' Starts at 500, the property's DefaultValue; the timer rejects 0.
     ''' </summary>
-    Private m_intKeyPressDelay As Integer
+    Private m_intKeyPressDelay As Integer = 500
 
 
     ''' <summary>
-    ''' The delayed key-press settings keep their field defaults: off, delay 0, member name Nothing.
+    ''' The delayed key-press settings keep their field defaults: off, delay 500, member name Nothing.
     ''' </summary>
     Public Sub New()
       Call Me.InitializeComponent()
@@ -196,7 +195,7 @@ Namespace WinForms.Common
 
     ''' <summary>
     ''' DefaultValue only tells the designer which value it may leave unwritten and what a reset
-    ''' returns to. The field itself starts at 0. The value is read once, when the
+    ''' returns to; the field starts at the same 500. The value is read once, when the
     ''' DelayKeyPressHandler is first created, so later changes are not passed on from here to a
     ''' handler that already exists.
     ''' </summary>
@@ -229,10 +228,13 @@ Namespace WinForms.Common
     End Property
 
     ''' <summary>
-    ''' Callback given to DelayKeyPressHandler, so its signature must match ProcessedEventHandler.
+    ''' Callback given to DelayKeyPressHandler, so its signature must match DelayedKeyPressEvent.
+    ''' With MatchDelayedKeyPress on, it first selects and shows the row whose
+    ''' DelayedKeyPressMember column matches the typed keys.
     ''' sender is whatever DataGridView1_KeyPress passed on, which is the inner grid.
     ''' </summary>
     Private Sub RaiseDelayedKeyPressed(ByVal sender As Object, ByVal strInputKeys As String)
+      If m_blnMatchDelayKeyPress Then Me.SelectAndDisplayRow(m_strDelayKeyPressMember, strInputKeys)
       RaiseEvent DelayedKeyPress(sender, strInputKeys)
     End Sub
 
@@ -247,9 +249,10 @@ Namespace WinForms.Common
       ' Pick up the underlying datasource from the grid and apply the filter.
       Dim dv As DataView = CType(Me.DataSource, DataView)
 
-      ' This test picks between two lookups: a primary-key Find, which returns at most one row,
-      ' and a Like search over strColumn, which can return many.
-      If dv.ContainsTextColumn(strColumn) Then
+      ' This test picks between two lookups: for a column that does not hold text, a primary-key
+      ' Find, which returns at most one row; for a text column, a Like search over strColumn,
+      ' which can return many.
+      If Not dv.ContainsTextColumn(strColumn) Then
         ' Rows.Find compares strCriteria with the table's primary key for an exact match;
         ' strColumn plays no part in this branch. DataRowCollection.Find throws
         ' MissingPrimaryKeyException when the table has no primary key. This branch returns at
@@ -416,11 +419,11 @@ Namespace WinForms.Common
         ' The handler is created on first use, with the KeyPressDelay in effect at that moment,
         ' and is kept for the life of the control.
         If IsNothing(m_objDelayedEvent) = True Then
-          Dim objCallback As DelayKeyPressHandler.ProcessedEventHandler = AddressOf RaiseDelayedKeyPressed
+          Dim objCallback As DelayKeyPressHandler.DelayedKeyPressEvent = AddressOf RaiseDelayedKeyPressed
           m_objDelayedEvent = New DelayKeyPressHandler(objCallback, m_intKeyPressDelay)
         End If
         ' sender here is the inner grid, and that is what later reaches DelayedKeyPress.
-        m_objDelayedEvent.KeyPressed(sender, e.KeyChar)
+        m_objDelayedEvent.DelayCall(sender, e)
       End If
     End Sub
 
@@ -454,8 +457,8 @@ Namespace WinForms.Common
         Case Is > 0
           If sngSize * 1.15F < 15 Then
             ' The new Font keeps only the family and the size. Bold, Italic and other styles are
-            ' dropped, and the unit becomes points. Cell styles that set their own Font do not
-            ' follow the change.
+            ' dropped, and the unit becomes points. DefaultCellStyle takes the new Font below; row,
+            ' column and cell styles that set their own Font do not follow the change.
             Me.DataGridView1.Font = New System.Drawing.Font(Me.DataGridView1.Font.FontFamily, sngSize * 1.15F)
           End If
 
@@ -464,6 +467,9 @@ Namespace WinForms.Common
             Me.DataGridView1.Font = New System.Drawing.Font(Me.DataGridView1.Font.FontFamily, sngSize / 1.15F)
           End If
       End Select
+      ' Mono's grid keeps its own copy of the font in DefaultCellStyle, so the cells follow only
+      ' through it.
+      Me.DataGridView1.DefaultCellStyle.Font = Me.DataGridView1.Font
     End Sub
 #End Region
 
