@@ -255,6 +255,27 @@ Class clsEncryption
 
   End Function
 
+  Private Function GetLittleEndianBytesFromString(ByVal strText As String) As Byte()
+    'get the UTF-16LE bytes of the text
+    Return System.Text.Encoding.Unicode.GetBytes(strText)
+  End Function
+
+  Private Function GetLittleEndianBytesFromStringAllowNothing(ByVal strText As String) As Byte()
+    'as GetLittleEndianBytesFromString; Nothing gives an empty array
+    If strText Is Nothing Then Return New Byte() {}
+    Return GetLittleEndianBytesFromString(strText)
+  End Function
+
+  Private Function GetStringFromLittleEndianBytes(ByVal arrBytes() As Byte) As String
+    'get the text from its UTF-16LE bytes
+    Return System.Text.Encoding.Unicode.GetString(arrBytes)
+  End Function
+
+  Private Function TransformFinalBlock(ByVal objCryptoTransform As ICryptoTransform, _
+      ByVal arrText() As Byte) As Byte()
+    Return objCryptoTransform.TransformFinalBlock(arrText, 0, arrText.Length)
+  End Function
+
   Private Shared Function ToHex(ByVal arrBytes() As Byte) As String
     'convert the input byte array to a hexadecimal string
 

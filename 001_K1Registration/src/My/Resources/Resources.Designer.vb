@@ -59,5 +59,23 @@ Namespace My.Resources
         Return CType(obj,System.Drawing.Bitmap)
       End Get
     End Property
+    
+    '''<summary>
+    '''  Looks up a localized string similar to Next.
+    '''</summary>
+    Friend ReadOnly Property Maintenance_Next() As String
+      Get
+        Return ResourceManager.GetString("Maintenance_Next", resourceCulture)
+      End Get
+    End Property
+    
+    '''<summary>
+    '''  Looks up a localized string similar to The data cannot be decrypted..
+    '''</summary>
+    Friend ReadOnly Property DataObject_CantDeryptString() As String
+      Get
+        Return ResourceManager.GetString("DataObject_CantDeryptString", resourceCulture)
+      End Get
+    End Property
   End Module
 End Namespace
