@@ -40,8 +40,8 @@ Public Class clsNewEncryption
       arrPlainText = GetBytes(strPlainText)
       arrCipherText = TransformFinalBlock(m_objCipher.CreateEncryptor, arrPlainText)
 
-      strPrefix = GetString(m_objCipher.IV)
-      Return .Append(strPrefix).Append(GetString(arrCipherText)).ToString
+      strPrefix = Convert.ToBase64String(m_objCipher.IV)
+      Return .Append(strPrefix).Append(ChrW(&H4)).Append(Convert.ToBase64String(arrCipherText)).ToString
     End With
 
   End Function
@@ -77,10 +77,10 @@ Public Class clsNewEncryption
     strPartOne = strCipherText.Substring(0, interSplitResult)
     strPartTwo = strCipherText.Substring(interSplitResult + 1, _
     strCipherText.Length - (interSplitResult + 1))
-    m_objCipher.IV = GetBytes(strPartOne)
+    m_objCipher.IV = Convert.FromBase64String(strPartOne)
     strCipherText = strPartTwo
 
-    arrPlainText = TransformFinalBlock(m_objCipher.CreateDecryptor, GetBytes(strCipherText))
+    arrPlainText = TransformFinalBlock(m_objCipher.CreateDecryptor, Convert.FromBase64String(strCipherText))
     Return GetString(arrPlainText)
   End Function
 
