@@ -88,7 +88,7 @@ Partial Class ucTitleBar
     '
     Me.picClose.BackColor = System.Drawing.Color.Transparent
     Me.picClose.Image = CType(resources.GetObject("picClose.Image"), System.Drawing.Image)
-    Me.picClose.Location = New System.Drawing.Point(-1, -1)
+    Me.picClose.Location = New System.Drawing.Point(55, -1)
     Me.picClose.Name = "picClose"
     Me.picClose.Size = New System.Drawing.Size(18, 22)
     Me.picClose.TabIndex = 13
@@ -97,7 +97,7 @@ Partial Class ucTitleBar
     'Panel1
     '
     Me.Panel1.BackColor = System.Drawing.Color.Transparent
-    Me.Panel1.Controls.Add(Me.picHelp)
+    Me.panIcon.Controls.Add(Me.picHelp)
     Me.Panel1.Controls.Add(Me.picIcon)
     Me.Panel1.Dock = System.Windows.Forms.DockStyle.Left
     Me.Panel1.Location = New System.Drawing.Point(0, 0)
@@ -108,11 +108,10 @@ Partial Class ucTitleBar
     'picHelp
     '
     Me.picHelp.BackColor = System.Drawing.Color.Transparent
-    Me.picHelp.Controls.Add(Me.Panel4)
-    Me.picHelp.Dock = System.Windows.Forms.DockStyle.Right
+    Me.panControl.Controls.Add(Me.Panel4)
     Me.picHelp.Location = New System.Drawing.Point(37, 0)
     Me.picHelp.Name = "picHelp"
-    Me.picHelp.Size = New System.Drawing.Size(22, 20)
+    Me.picHelp.Size = New System.Drawing.Size(18, 20)
     Me.picHelp.TabIndex = 12
     Me.picHelp.TabStop = False
     '
@@ -137,7 +136,7 @@ Partial Class ucTitleBar
     Me.Panel4.Controls.Add(Me.picHelpNormal)
     Me.Panel4.Controls.Add(Me.picMinimizeNormal)
     Me.Panel4.Controls.Add(Me.picCloseNormal)
-    Me.Panel4.Dock = System.Windows.Forms.DockStyle.Right
+    Me.Panel4.Dock = System.Windows.Forms.DockStyle.Fill
     Me.Panel4.Location = New System.Drawing.Point(405, 0)
     Me.Panel4.Name = "Panel4"
     Me.Panel4.Size = New System.Drawing.Size(73, 20)
@@ -231,7 +230,7 @@ Partial Class ucTitleBar
     '
     Me.panControl.BackColor = System.Drawing.Color.Transparent
     Me.panControl.Controls.Add(Me.panIcon)
-    Me.panControl.Controls.Add(Me.picMaximize)
+    Me.panIcon.Controls.Add(Me.picMaximize)
     Me.panControl.Controls.Add(Me.picMaximizeNormal)
     Me.panControl.Controls.Add(Me.picMaximizeOver)
     Me.panControl.Controls.Add(Me.picMaximizeNormal2)
@@ -245,25 +244,25 @@ Partial Class ucTitleBar
     'panIcon
     '
     Me.panIcon.BackColor = System.Drawing.Color.Transparent
+    Me.panIcon.Controls.Add(Me.picMinimize)
     Me.panIcon.Controls.Add(Me.picClose)
     Me.panIcon.Controls.Add(Me.picMinimizeOver)
     Me.panIcon.Controls.Add(Me.picHelpOver)
     Me.panIcon.Controls.Add(Me.picMinimizeNormal)
-    Me.panIcon.Controls.Add(Me.picMinimize)
     Me.panIcon.Controls.Add(Me.picHelpNormal)
     Me.panIcon.Controls.Add(Me.picCloseNormal)
     Me.panIcon.Controls.Add(Me.picCloseOver)
     Me.panIcon.Dock = System.Windows.Forms.DockStyle.Right
     Me.panIcon.Location = New System.Drawing.Point(282, 0)
     Me.panIcon.Name = "panIcon"
-    Me.panIcon.Size = New System.Drawing.Size(64, 20)
+    Me.panIcon.Size = New System.Drawing.Size(73, 20)
     Me.panIcon.TabIndex = 21
     '
     'picMaximize
     '
     Me.picMaximize.BackColor = System.Drawing.Color.Transparent
     Me.picMaximize.Image = CType(resources.GetObject("picMaximize.Image"), System.Drawing.Image)
-    Me.picMaximize.Location = New System.Drawing.Point(444, 61)
+    Me.picMaximize.Location = New System.Drawing.Point(19, -1)
     Me.picMaximize.Name = "picMaximize"
     Me.picMaximize.Size = New System.Drawing.Size(18, 22)
     Me.picMaximize.TabIndex = 29

@@ -5,6 +5,7 @@ Class ucTitleBar
   Private m_blnUseMinimize As Boolean
   Private m_blnUseHelp As Boolean
   Private m_blnUseClose As Boolean
+  Private m_ptDragStart As Point
 
   Public Event CloseClicked()
 
@@ -97,12 +98,18 @@ Class ucTitleBar
   End Property
 
   Private Sub lblTitle_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblTitle.MouseDown
-    Call ReleaseCapture()
-    Call SendMessage(Me.Parent.Parent.Handle.ToInt32, WM_NCLBUTTONDOWN, HTCAPTION, 0)
+    m_ptDragStart = e.Location
+  End Sub
+
+  Private Sub lblTitle_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblTitle.MouseMove
+    'drag the window by its title
+    If e.Button = MouseButtons.Left AndAlso Me.FindForm IsNot Nothing Then
+      Me.FindForm.Location += New Size(e.X - m_ptDragStart.X, e.Y - m_ptDragStart.Y)
+    End If
   End Sub
 
   Private Sub lblTitle_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblTitle.TextChanged
-    Call SetWindowText(Me.Parent.Handle.ToInt32, lblTitle.Text)
+    If Me.FindForm IsNot Nothing Then Me.FindForm.Text = lblTitle.Text
   End Sub
 
   Private Sub picMinimize_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles picMinimize.MouseEnter
