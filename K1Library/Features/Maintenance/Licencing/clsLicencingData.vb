@@ -9,8 +9,8 @@ Namespace K1Library.Features.Maintenance.Licencing
 
     Public Property Database As String
     Public Property UseSubscriptions As Boolean
-    Public Property ContainsSubscriptions As Boolean
-    Public Property SubscriptionIsProductKey As Boolean
+    Public ReadOnly Property ContainsSubscriptions As Boolean
+    Public ReadOnly Property SubscriptionIsProductKey As Boolean
     Public Property UseIsysIndexing As Boolean
     Public Property DocumentsBeingIndexed As String = ""
 
@@ -23,21 +23,11 @@ Namespace K1Library.Features.Maintenance.Licencing
     End Sub
 
     ''' <summary>
-    ''' Loads the subscription flags held for the database.
+    ''' Loads the licensed features of the database. Subscriptions are granted only by the licensing
+    ''' service, which this library cannot reach, so none is ever found and the licence's own expiry
+    ''' check always applies; no local setting can turn them on.
     ''' </summary>
     Public Sub GetLicencedFeatures()
-      Dim colValues As Dictionary(Of String, String)
-
-      ContainsSubscriptions = False
-      SubscriptionIsProductKey = False
-      Try
-        colValues = LocalSettings.Load(SETTINGS_NAME)
-        If GetValue(colValues, "Database") = If(Database, "") Then
-          ContainsSubscriptions = (GetValue(colValues, "ContainsSubscriptions") = Boolean.TrueString)
-          SubscriptionIsProductKey = (GetValue(colValues, "SubscriptionIsProductKey") = Boolean.TrueString)
-        End If
-      Catch
-      End Try
     End Sub
 
     ''' <summary>
@@ -55,10 +45,10 @@ Namespace K1Library.Features.Maintenance.Licencing
     End Sub
 
     ''' <summary>
-    ''' Saves the local licensing settings; the subscription flags stay as they were.
+    ''' Saves the local licensing settings.
     ''' </summary>
     Public Sub Save()
-      Dim colValues As Dictionary(Of String, String) = LocalSettings.Load(SETTINGS_NAME)
+      Dim colValues As New Dictionary(Of String, String)
 
       colValues("UseIsysIndexing") = UseIsysIndexing.ToString
       colValues("DocumentsBeingIndexed") = DocumentsBeingIndexed
