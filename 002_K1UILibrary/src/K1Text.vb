@@ -34,6 +34,7 @@ Public Class K1Text
     Private Const WM_VSCROLL As Integer = &H115
     Private Const WM_MOUSEMOVE As Integer = &H200
     Private Const WM_CAPTURECHANGED As Integer = &H215
+    Private Const WM_MOUSEWHEEL As Integer = &H20A
 
     ' public events raised by the control
     Public Event TextPasted(ByVal strText As String)
@@ -84,28 +85,44 @@ Public Class K1Text
             ' get the top visible line [or this could be manually controlled]
             intFirstLine = FirstVisibleLine
 
-            ' get the character at the top left of the client area
+            ' get the character at the bottom left of the client area
+            intResult(1) = ClientSize.Height - 1
             intLastChar = W32.SendMessage(Handle, EM_CHARFROMPOS, 0, intResult)
 
-            Return 0
+            Return CInt(W32.SendMessage(Handle, EM_LINEFROMCHAR, intLastChar, 0&))
         End Get
     End Property
 
+    ''' Get the index of the line that holds the caret
     Public ReadOnly Property CurrentLine() As Integer
         Get
-            Return 0
+            Return CInt(W32.SendMessage(Handle, EM_LINEFROMCHAR, -1&, 0&))
 
         End Get
     End Property
 
-    ''' Scroll the control vertically to a given line
+    ''' Scroll the control vertically by a number of lines (down when positive)
     Public Sub ScrollVertically(ByVal intLines As Integer)
         ' don't allow scrolling past the last visible point
         Dim intLastLine As Integer = LineCount - LastVisibleLine
 
         ' scroll the text of the control
-        W32.SendMessage(Me.Handle, EM_LINESCROLL, 0, intLastLine)
+        W32.SendMessage(Me.Handle, EM_LINESCROLL, 0, Math.Min(intLines, intLastLine))
     End Sub
+
+    '''     Mono's TextBox pastes and undoes inside its own key handling and sends no WM_PASTE or
+    '''     WM_UNDO, so those keys pass through WndProc as the messages first.
+    Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
+        Select Case keyData
+            Case Keys.Control Or Keys.V, Keys.Shift Or Keys.Insert
+                WndProc(Message.Create(Handle, WM_PASTE, IntPtr.Zero, IntPtr.Zero))
+            Case Keys.Control Or Keys.Z
+                WndProc(Message.Create(Handle, WM_UNDO, IntPtr.Zero, IntPtr.Zero))
+            Case Keys.Control Or Keys.A
+                RaiseEvent SelectAllText()
+        End Select
+        Return MyBase.ProcessCmdKey(msg, keyData)
+    End Function
 
     '''     Handle the WndProc for the control.
     Protected Overrides Sub WndProc( _
@@ -131,8 +148,8 @@ Public Class K1Text
                 ' performed on the text (even if the undo failed)
                 RaiseEvent Undone()
 
-            ' Only vertical scroll bar messages raise this. Typing and keyboard caret moves do
-            ' not.
+            ' Vertical scroll bar messages raise this; under Mono, key releases and the wheel do
+            ' (after the base has moved the lines).
             Case WM_VSCROLL
                 ' the visible lines have moved
                 RaiseEvent CaretPositionChanged()
@@ -140,6 +157,7 @@ Public Class K1Text
         End Select
         ' Every message, including those matched above, still reaches the base TextBox.
         MyBase.WndProc(m)
+        If m.Msg = EM_KEYUP OrElse m.Msg = WM_MOUSEWHEEL Then RaiseEvent CaretPositionChanged()
     End Sub
 
 End Class

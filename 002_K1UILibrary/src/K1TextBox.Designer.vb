@@ -26,6 +26,7 @@ Partial Class K1TextBox
           Or System.Windows.Forms.AnchorStyles.Bottom) _
           Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
     Me.VScrollBar1.Dock = System.Windows.Forms.DockStyle.Right
+    Me.VScrollBar1.LargeChange = 1
     Me.VScrollBar1.Location = New System.Drawing.Point(252, 0)
     Me.VScrollBar1.Name = "VScrollBar1"
     Me.VScrollBar1.Size = New System.Drawing.Size(16, 150)

@@ -52,6 +52,8 @@ Public Class K1TextBox
     End Get
     Set(ByVal value As Boolean)
       txtValue.Multiline = value
+      ' Mono gives a multiline box back the last height set on it, not the one its anchors gave.
+      If value Then txtValue.Height = ClientSize.Height
     End Set
   End Property
 
@@ -110,7 +112,7 @@ Public Class K1TextBox
   Private ReadOnly Property AllowScrolling() As Boolean
     Get
       ' Scroll only if the text is taller than the input box and there are limit lines
-      If MyBase.Height < txtValue.PreferredHeight AndAlso MyBase.Height > 32 Then Return True
+      If MyBase.Height < txtValue.LineCount * txtValue.Font.Height AndAlso MyBase.Height > 32 Then Return True
       Return False
     End Get
   End Property
@@ -329,6 +331,9 @@ Public Class K1TextBox
   End Sub
 
   Private Sub ScrollTextBox(ByVal intLine As Integer)
+    ' The bar holds the caret's line as GetLineFromCharIndex numbers it (kept within the bar's
+    ' range): the text scrolls by as many lines as the new line lies from it.
+    txtValue.ScrollVertically(intLine - Math.Min(txtValue.GetLineFromCharIndex(txtValue.SelectionStart), VScrollBar1.Maximum))
     VScrollBar1.Value = intLine
   End Sub
 
@@ -360,13 +365,13 @@ Public Class K1TextBox
   ' Text box events
   '------------------------------------------------
 
-  Private Sub txtValue_CaretPositionChanged()
+  Private Sub txtValue_CaretPositionChanged() Handles txtValue.CaretPositionChanged
     If Me.AllowScrolling AndAlso m_blnScrollBar AndAlso m_blnScrollDown = False Then
       SetScrollBarPosition()
     End If
   End Sub
 
-  Private Sub txtValue_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseUp
+  Private Sub txtValue_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles txtValue.MouseUp
     If Me.AllowScrolling AndAlso m_blnScrollBar AndAlso m_blnScrollDown = False Then
       SetScrollBarPosition()
     End If
@@ -386,7 +391,7 @@ Public Class K1TextBox
   ' Scroll bar events
   '-----------------------------------------------
   Private Sub VScrollBar1_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles VScrollBar1.Scroll
-    SetScrollBarPosition(VScrollBar1.Value)
+    SetScrollBarPosition(e.NewValue)
   End Sub
 
   Private Sub VScrollBar1_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles VScrollBar1.ValueChanged
@@ -414,6 +419,7 @@ Public Class K1TextBox
 
   Private Sub K1TextBox_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.SizeChanged
     If m_blnInitializing Then Exit Sub
+    txtValue.Height = ClientSize.Height
   End Sub
 
 #Region " Text changed events "
@@ -443,7 +449,7 @@ Public Class K1TextBox
     RaiseEvent TextPasted(strText)
   End Sub
 
-  Private Sub txtValue_SelectAllText() Handles txtValue.SelectAll
+  Private Sub txtValue_SelectAllText() Handles txtValue.SelectAllText
     ' Select-all and undo are reported as TextChanged with e as Nothing, so TextChanged handlers
     ' must allow a null e.
     RaiseEvent TextChanged(txtValue, Nothing)

@@ -42,7 +42,7 @@ Public Class PostAmbleTextBox
     ' capture the tab key to use for next and previous field 
     Dim m_keyData As Windows.Forms.Keys = keyData
 
-    ' AcceptsTab wins and inserts a tab. Otherwise one pending postamble paste raises the event
+    ' AcceptsTab wins and inserts a tab. Otherwise a pending postamble paste raises the event once
     ' and the key goes on to base processing. Otherwise the text is cleared, and TabOnPostAmble
     ' decides whether the key counts as handled.
     If m_keyData = Windows.Forms.Keys.Tab Then
@@ -51,7 +51,8 @@ Public Class PostAmbleTextBox
         txtValue.SelectedText = ControlChars.Tab
         txtValue.SelectionLength = 0
         Return True
-      ElseIf (m_intPostAmbleEntered = 1) Then
+      ElseIf (m_intPostAmbleEntered > 0) Then
+        m_intPostAmbleEntered = 0
         RaiseEvent PostAmbleEntered()
       Else
         If m_blnTabOnPostAmble = True Then
