@@ -102,6 +102,6 @@ Module modMain
   ''' Tells the user something (a bad switch, a refused entry, a file that cannot be read).
   ''' </summary>
   Friend Sub ShowMessage(ByVal strText As String)
-    MessageBox.Show(strText, g_strAppName)
+    K1MsgBox(strText, K1MessageBox.enumMsgType.OK, g_strAppName, Nothing, ContentAlignment.MiddleCenter)
   End Sub
 End Module
