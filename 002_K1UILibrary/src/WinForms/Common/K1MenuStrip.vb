@@ -13,32 +13,41 @@ Public Class K1MenuStrip
 
     Public Property ColorBegin As Color
         Get
+            Return m_objColorTable.ColorBegin
         End Get
         Set
+            m_objColorTable.ColorBegin = Value
         End Set
     End Property
     Public Property ColorMiddle As Color
         Get
+            Return m_objColorTable.ColorMiddle
         End Get
         Set
+            m_objColorTable.ColorMiddle = Value
         End Set
 	End Property
     Public Property ColorEnd As Color
         Get
+            Return m_objColorTable.ColorEnd
         End Get
         Set
+            m_objColorTable.ColorEnd = Value
         End Set
 	End Property
 
 	Public Sub New()
 		MyBase.New()
+
+		' Create our new Color table, and the renderer that paints the strip with it.
+		m_objColorTable = New K1ColorTable
+		m_objRenderer = New K1Renderer(m_objColorTable)
+		MyBase.Renderer = m_objRenderer
 	End Sub
 
-	''' <summary>
-	''' Runs only if attached to Disposed with AddHandler.
-	''' </summary>
-	Private Sub K1MenuStrip_Disposed(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
+	Private Sub K1MenuStrip_Disposed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Disposed
+		m_objRenderer = Nothing
+		m_objColorTable = Nothing
 	End Sub
 
 End Class

@@ -40,6 +40,14 @@ Namespace WinForms.Containers
 
 #End Region
 
+        ''' <summary>
+        ''' Builds the paths, brush and Region for the default size, which raises no resize.
+        ''' </summary>
+        Public Sub New()
+            MyBase.New()
+            Me.OnResize(System.EventArgs.Empty)
+        End Sub
+
 #Region " Properties "
 
         <Category("Behavior")> _
@@ -167,8 +175,8 @@ Namespace WinForms.Containers
 #Region " Event Handlers "
 
         ''' <summary>
-        ''' Only the border path is drawn here; the Region set from m_objRegionPath clips all
-        ''' painting to the cut-corner shape.
+        ''' The brush fills the client area and the border path is drawn over it; the Region set
+        ''' from m_objRegionPath clips all painting to the cut-corner shape.
         ''' </summary>
         Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
 
@@ -192,6 +200,7 @@ Namespace WinForms.Containers
                 ' // Dump the current buffer into the graphics region
 
                 .RenderingOrigin = New Point(0, 0)
+                .FillRectangle(m_objBrush, objFilterRectangle)
 
                 ' // Draw the borders around each character segment
 

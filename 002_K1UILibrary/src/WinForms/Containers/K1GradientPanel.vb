@@ -11,6 +11,7 @@ Namespace WinForms.Containers
         Private m_blnBorderLeftVisible As Boolean
         Private m_blnBorderRightVisible As Boolean
         Private m_objBorderStyle As BorderStyle
+        Private m_objGradientColor As Color
 
         ''' <summary>
         ''' Setting Color1 or Color2 does not invalidate the control; the new value shows on the
@@ -34,6 +35,23 @@ Namespace WinForms.Containers
             End Set
         End Property
 
+        ''' <summary>
+        ''' A single colour: the panel is filled from BackColor at the top to this colour at the
+        ''' bottom. It takes the place of the Color1/Color2 gradient while it is set.
+        ''' </summary>
+        Public Property GradientColor() As Color
+            Get
+                Return m_objGradientColor
+            End Get
+            Set(ByVal value As Color)
+                m_objGradientColor = value
+                Me.Invalidate()
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' True paints no gradient: the parent shows through the panel.
+        ''' </summary>
         Public Property Transparent() As Boolean
             Get
                 Return m_blnTransparent
@@ -93,8 +111,17 @@ Namespace WinForms.Containers
             End Set
         End Property
 
-        Private Sub clsPanel_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
-            If Not (Me.Color1.IsEmpty OrElse Me.Color2.IsEmpty) Then
+        ''' <summary>
+        ''' Paints the gradient, then a line in BorderStyle on each side whose flag is set.
+        ''' </summary>
+        Private Sub clsPanel_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+            Dim eSide As ButtonBorderStyle  ' The line style of a visible side
+
+            If Not (Me.Transparent OrElse Me.GradientColor.IsEmpty) Then
+                Using objBrush As Brush = modUI.GetPaintBrush(modUI.BrushType.Gradient, Me.ClientRectangle, Me.BackColor, Me.GradientColor, Drawing2D.LinearGradientMode.Vertical)
+                    e.Graphics.FillRectangle(objBrush, Me.ClientRectangle)
+                End Using
+            ElseIf Not (Me.Transparent OrElse Me.Color1.IsEmpty OrElse Me.Color2.IsEmpty) Then
                 With e.Graphics
                     Dim rect As New Rectangle(0, 0, Me.Width, Me.Height)
                     Dim blend As New Drawing2D.ColorBlend()
@@ -125,6 +152,17 @@ Namespace WinForms.Containers
                 ' // If the brush colors are not specified, just paint transparent control
                 Me.BackColor = Color.Transparent
             End If
+
+            Select Case m_objBorderStyle
+                Case System.Windows.Forms.BorderStyle.FixedSingle : eSide = ButtonBorderStyle.Solid
+                Case System.Windows.Forms.BorderStyle.Fixed3D : eSide = ButtonBorderStyle.Inset
+                Case Else : Return
+            End Select
+            ControlPaint.DrawBorder(e.Graphics, Me.ClientRectangle, _
+                SystemColors.ControlDark, 1, If(m_blnBorderLeftVisible, eSide, ButtonBorderStyle.None), _
+                SystemColors.ControlDark, 1, If(m_blnBorderTopVisible, eSide, ButtonBorderStyle.None), _
+                SystemColors.ControlDark, 1, If(m_blnBorderRightVisible, eSide, ButtonBorderStyle.None), _
+                SystemColors.ControlDark, 1, If(m_blnBorderBottomVisible, eSide, ButtonBorderStyle.None))
 
         End Sub
 

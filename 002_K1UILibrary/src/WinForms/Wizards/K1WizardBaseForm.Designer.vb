@@ -52,7 +52,7 @@ Partial Class K1WizardBaseForm
         'panContent
         '
         Me.panContent.BackColor = System.Drawing.Color.White
-        Me.panContent.BorderColor = System.Drawing.Color.FromArgb(CType(CType(201, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(242, Byte), Integer))
+        Me.panContent.BorderColour = System.Drawing.Color.FromArgb(CType(CType(201, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(242, Byte), Integer))
         Me.panContent.Controls.Add(Me.panStep)
         Me.panContent.Controls.Add(Me.panCommands)
         Me.panContent.Dock = System.Windows.Forms.DockStyle.Fill

@@ -623,7 +623,7 @@ Public Class K1WizardBaseForm
         ' These replace the colours set in the designer, so the header and content show plain
         ' white.
         Me.panHeader.GradientColor = Color.White
-        Me.panContent.BorderColor = Color.White
+        Me.panContent.BorderColour = Color.White
         Me.panContent.BackColor = Color.White
 
         Me.panContent.Left = 0
