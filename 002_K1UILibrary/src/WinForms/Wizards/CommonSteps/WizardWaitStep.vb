@@ -37,6 +37,25 @@ Namespace WinForms.Wizards.CommonSteps
             ' This must follow InitializeComponent, which creates the bar and sets the designer's
             ' mode first.
             Me.K1ProgressBar1.ProgressBarType = eProgressBarType
+            Me.StartMarquee()
+
+            ' The steps' shared progress events feed this step until it is disposed.
+            AddHandler WizardStepBase.NewProgressMessage, AddressOf Me.NewMessage
+            AddHandler WizardStepBase.IncrementMessage, AddressOf Me.Increment
+        End Sub
+
+        ''' <summary>Any bar but the incremental one is a marquee that moves on its timer.</summary>
+        Private Sub StartMarquee()
+            If Me.K1ProgressBar1.ProgressBarType <> K1UILibrary.WinForms.Common.K1ProgressBar.enumProgressBarType.INCREMENTAL Then Me.K1ProgressBar1.StartTimer()
+        End Sub
+
+        ''' <summary>
+        ''' The wizard disables itself (and so this step and its bar, which stops its timer) while it
+        ''' works; the marquee keeps moving.
+        ''' </summary>
+        Protected Overrides Sub OnEnabledChanged(ByVal e As System.EventArgs)
+            MyBase.OnEnabledChanged(e)
+            Me.StartMarquee()
         End Sub
 
 #End Region
@@ -56,7 +75,11 @@ Namespace WinForms.Wizards.CommonSteps
         ''' <param name="strNewMessage">The new message that will be added</param>
         Private Sub NewMessage(ByVal strNewMessage As String)
             Try
-                Me.lblMessage.Text = strNewMessage
+                If Me.InvokeRequired Then
+                    Me.Invoke(New NewMessageHandler(AddressOf Me.NewMessage), strNewMessage)
+                Else
+                    Me.lblMessage.Text = strNewMessage
+                End If
             Catch ex As Exception
                 ' the message will not always be displayed due to threading.  IF sucessful great.  if not, do nothing 
             End Try
@@ -74,6 +97,14 @@ Namespace WinForms.Wizards.CommonSteps
         ''' <param name="intValue">the value the progress will change by (ie 1 or -1 for example)</param>
         ''' <param name="strNewMessage">the message that should be displayed when processing is done (based off of NewMessage)</param>
         Private Sub Increment(ByVal intValue As Integer, ByVal strNewMessage As String)
+            If Me.InvokeRequired Then
+                ' Run on the UI thread, where the bar and the label belong.
+                Try
+                    Me.Invoke(New IncrementHandler(AddressOf Me.Increment), intValue, strNewMessage)
+                Catch ex As Exception
+                End Try
+                Return
+            End If
             Try
                 Me.K1ProgressBar1.Increment(intValue, strNewMessage)
             Catch ex As Exception
@@ -93,6 +124,12 @@ Namespace WinForms.Wizards.CommonSteps
         ''' <summary>Resets the progressbar length.  Use this once a additional progress bars have been calculated.</summary>
         ''' <param name="intMaximumValue">The maximum that the progress can go to</param>
         Private Sub ResetProgressBar(ByVal ForeColor As System.Drawing.Color, ByVal ForeColor2 As System.Drawing.Color, ByVal intMaximumValue As Integer, ByVal intMinimumValue As Integer)
+            If Me.InvokeRequired Then
+                Me.Invoke(New ResetProgressBarHandler(AddressOf Me.ResetProgressBar), ForeColor, ForeColor2, intMaximumValue, intMinimumValue)
+                Return
+            End If
+            Me.K1ProgressBar1.ForeColor = ForeColor
+            Me.K1ProgressBar1.ForeColor2 = ForeColor2
             ' InitColoredProgressBar takes the minimum first, which is the reverse of this
             ' method's parameter order.
             Me.K1ProgressBar1.InitColoredProgressBar(intMinimumValue, intMaximumValue, False)
@@ -103,6 +140,8 @@ Namespace WinForms.Wizards.CommonSteps
 #Region " Cleanup "
 
         Private Sub WizardWaitStep_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+            RemoveHandler WizardStepBase.NewProgressMessage, AddressOf Me.NewMessage
+            RemoveHandler WizardStepBase.IncrementMessage, AddressOf Me.Increment
         End Sub
 
 #End Region
