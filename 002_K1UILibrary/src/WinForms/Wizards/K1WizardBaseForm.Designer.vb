@@ -54,7 +54,6 @@ Partial Class K1WizardBaseForm
         Me.panContent.BackColor = System.Drawing.Color.White
         Me.panContent.BorderColour = System.Drawing.Color.FromArgb(CType(CType(201, Byte), Integer), CType(CType(221, Byte), Integer), CType(CType(242, Byte), Integer))
         Me.panContent.Controls.Add(Me.panStep)
-        Me.panContent.Controls.Add(Me.panCommands)
         Me.panContent.Dock = System.Windows.Forms.DockStyle.Fill
         Me.panContent.Location = New System.Drawing.Point(0, 97)
         Me.panContent.Margin = New System.Windows.Forms.Padding(0)
@@ -213,8 +212,9 @@ Partial Class K1WizardBaseForm
         'K1WizardBaseForm
         '
         Me.ClientSize = New System.Drawing.Size(554, 519)
-        Me.Controls.Add(Me.panHeader)
         Me.Controls.Add(Me.panContent)
+        Me.Controls.Add(Me.panCommands)
+        Me.Controls.Add(Me.panHeader)
         Me.Icon = Global.K1UILibrary.My.Resources.Resources.WizardIcon16
         Me.KeyPreview = True
         Me.Name = "K1WizardBaseForm"

@@ -9,9 +9,9 @@ Public Class K1WizardBaseForm
 
 #Region " Private Variables "
 
-    Protected m_intCurrentStep As Integer
+    Protected m_intCurrentStep As Integer = -1
     Protected m_colLoadedSteps As K1Library.FrameworkCollections.K1Collection(Of WizardStepBase)
-    Private m_colBookmarks As K1Library.FrameworkCollections.K1Collection(Of WizardBookmark)
+    Private m_colBookmarks As New K1Library.FrameworkCollections.K1Collection(Of WizardBookmark)
     Protected m_objWizardJobHandler As IWizardStorage
     ''' <summary>
     ''' Translated once, when the form is created; later language changes are not picked up.
@@ -88,7 +88,8 @@ Public Class K1WizardBaseForm
     <Browsable(False)>
     Public Overrides Property Text As String
         Get
-            Return Me.TitleBarText
+            ' Mono's Form constructor reads Text (for CreateParams) before the title bar exists.
+            Return If(Me.K1TitleBar1 Is Nothing, MyBase.Text, Me.TitleBarText)
         End Get
         Set(ByVal value As String)
             ' Only the custom title bar changes; the base Form.Text is not set through this
@@ -125,10 +126,10 @@ Public Class K1WizardBaseForm
 
     Public Property TitleBarIcon As Image
         Get
-            Return Me.K1TitleBar1.TitleIcon
+            Return Me.K1TitleBar1.Icon
         End Get
         Set(ByVal value As Image)
-            Me.K1TitleBar1.TitleIcon = value
+            Me.K1TitleBar1.Icon = value
         End Set
     End Property
 
@@ -174,9 +175,8 @@ Public Class K1WizardBaseForm
 
     Protected ReadOnly Property CurrentStep As WizardStepBase
         Get
-            ' -1 means no step is current. The field starts at 0, which is the slot
-            ' LoadFirstHubStep fills.
-            Return Helper.IIf(Of WizardStepBase)(Me.m_intCurrentStep = -1, Nothing, Me.m_colLoadedSteps(Me.m_intCurrentStep))
+            ' -1 (until LoadFirstHubStep) means no step is current.
+            Return If(Me.m_intCurrentStep = -1, Nothing, Me.m_colLoadedSteps(Me.m_intCurrentStep))
         End Get
     End Property
 
@@ -199,6 +199,7 @@ Public Class K1WizardBaseForm
 
     Private Sub UnloadWaitStep(ByVal objWaitStep As WizardWaitStep)
         objWaitStep.Enabled = False
+        objWaitStep.Dispose()
     End Sub
 
     Private Sub ChangeStep(ByVal blnForward As Boolean)
@@ -208,6 +209,9 @@ Public Class K1WizardBaseForm
         ' the page they are on is always page (i).  When they navigate to the next page, the
         ' counter i is incremented, then we replace the WizardStep control with our new page
         ' --------
+
+        ' The step after this one comes from the cache, else from the current step's NextStep
+        If blnForward AndAlso Me.m_colLoadedSteps.Count = Me.m_intCurrentStep + 1 Then Me.AddStep(Me.CurrentStep.NextStep)
 
         ' First set the WizardStep control to nothing
         Me.panStep.Controls.Clear()
@@ -242,11 +246,12 @@ Public Class K1WizardBaseForm
 
         ' First remove the WizardStep object
         Dim objWizardStep As WizardStepBase = Me.CurrentStep
-        objWizardStep.WizardFormActive = False
+        objWizardStep.Enabled = False
 
-        ' The current step is not cleared, so the wait step is added after it and the step stays
-        ' at Controls(0).
-        Me.panStep.Controls.Add(New WizardWaitStep())
+        ' The current step stays, disabled, behind the wait step.
+        Dim objWaitStep As New WizardWaitStep(objWizardStep.ProgressBarType)
+        Me.panStep.Controls.Add(objWaitStep)
+        objWaitStep.BringToFront()
 
         ' Disable all clicks to the ever helpful MDI screen!
         Me.Enabled = False
@@ -284,14 +289,16 @@ Public Class K1WizardBaseForm
         ' Now run the code on the new step
         Me.panStep.Controls.Clear()
         Me.panStep.Controls.Add(objNewStep)
+        If TypeOf objOldStep Is WizardWaitStep Then Me.UnloadWaitStep(objOldStep)
 
     End Sub
 
     Protected Sub SetupForm(ByVal objCurrentStep As WizardStepBase)
 
         ' Set the step title
-        Me.pbImage.Image = objCurrentStep.StepImage
-        Me.lblDescription.Text = objCurrentStep.StepInstructions
+        Me.pbImage.Image = objCurrentStep.Image
+        Me.pbImage.Visible = objCurrentStep.Image IsNot Nothing
+        Me.lblDescription.Text = objCurrentStep.Description
 
         ' If this is form has just been opened then check whether this is the bookmark step, if so activate the
         ' bookmark button
@@ -299,10 +306,18 @@ Public Class K1WizardBaseForm
             ' Yes, do it.
             Me.btnBookmark.Visible = True
             Me.m_colBookmarks.Add(objCurrentStep.Bookmark)
+            Me.ContextMenuStrip1.Tag = objCurrentStep.Bookmark
         End If
 
         ' Set the visibility of the Cancel Back button
-        Me.btnBack.Visible = objCurrentStep.EnableBackButton
+        Me.btnBack.Visible = objCurrentStep.UseBackButton
+
+        ' The buttons the step asks for, with its captions (Next and Commit share one place)
+        Me.btnBack.Text = objCurrentStep.BackText
+        Me.btnNext.Text = objCurrentStep.NextText
+        Me.btnCommit.Text = objCurrentStep.CommitText
+        Me.btnNext.Visible = objCurrentStep.UseNextButton
+        Me.btnCommit.Visible = objCurrentStep.UseCommitButton AndAlso Not objCurrentStep.UseNextButton
 
         ' Now set the cancel button on the last form, otherwise cancel becomes irrevelant
         Me.SetButtonText(Me.btnCancel, Helper.IIf(Of String)(objCurrentStep.BackText = "Previous Step", Me.m_strCancelText, objCurrentStep.BackText))
@@ -330,7 +345,7 @@ Public Class K1WizardBaseForm
 
         With Me.CurrentStep
             ' Leaving the data entry step, so save the fields that need to be saved
-            .PerformSave()
+            .PerformCommit()
 
             ' Before loading the next step, does the current step have a post replace
             ' substitution
@@ -392,9 +407,10 @@ Public Class K1WizardBaseForm
     End Sub
     Public Sub LoadFirstHubStep(ByVal objStep As WizardStepBase, ByVal strTitle As String)
 
-        ' Discards any steps loaded before. The index is not reset here, and the new step sits at
-        ' index 0.
+        ' Discards any steps loaded before; the new step sits at index 0.
         Me.m_colLoadedSteps = (New K1Library.FrameworkCollections.K1Collection(Of WizardStepBase)())
+        Me.m_intCurrentStep = 0
+        Me.Text = strTitle
 
         ' Create the first step
         ' Add the first step into the collection
@@ -407,13 +423,13 @@ Public Class K1WizardBaseForm
     Private Sub RevertToBookmark()
 
         ' Determine the step that we need to revert to
-        Dim intStepToLoad As Integer = CInt(TryCast(Me.ContextMenuStrip1.Tag, WizardBookmark).Step)
+        Dim intStepToLoad As Integer = CInt(TryCast(Me.ContextMenuStrip1.Tag, WizardBookmark).StepIndex)
 
         ' Clear out any cached steps that come beyond the step we are reverting to
         Me.ClearCacheFrom(intStepToLoad)
 
-        ' Set the current step index
-        Me.m_intCurrentStep = Me.m_colLoadedSteps.IndexOf(Me.m_colLoadedSteps.Where(Function(i) CInt(i.Bookmark.Step) = intStepToLoad).First)
+        ' Set the current step index just after it, as ChangeStep(False) goes one step back
+        Me.m_intCurrentStep = Me.m_colLoadedSteps.IndexOf(Me.m_colLoadedSteps.Where(Function(i) i.Bookmark IsNot Nothing AndAlso CInt(i.Bookmark.StepIndex) = intStepToLoad).First) + 1
 
         ' Load the old step into the view
         Me.ChangeStep(False)
@@ -533,20 +549,23 @@ Public Class K1WizardBaseForm
         Dim objCommitJob As WizardStepBase = CTypeDynamic(Of WizardStepBase)(e.Argument)
 
         ' Commit the data via the users function
-        objCommitJob.PerformSave()
+        objCommitJob.PerformCommit()
 
     End Sub
 
     Private Sub bwCommitStep_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwCommitStep.RunWorkerCompleted
-        ' e.Error carries any exception PerformSave threw on the worker thread. On success the
+        ' e.Error carries any exception PerformCommit threw on the worker thread. On success the
         ' panel is left empty, with no step shown.
+        Dim objWaitStep As WizardWaitStep = CType(Me.panStep.Controls(0), WizardWaitStep)
         If e.Error Is Nothing Then
             ' Show the task complete image
             Me.panStep.Controls.Clear()
         Else
             ' Something went bad during the commital!
+            Me.panStep.Controls.Remove(objWaitStep)
             Me.panStep.Controls(0).Enabled = True
         End If
+        Me.UnloadWaitStep(objWaitStep)
 
         ' Reset the enabled flag
         Me.Enabled = True
@@ -554,6 +573,13 @@ Public Class K1WizardBaseForm
         ' And the wait cursor
         Application.UseWaitCursor = False
         Me.Cursor = Cursors.Default
+
+        ' Tell the user of a failure, or close when the step asks for it
+        If e.Error IsNot Nothing Then
+            K1MsgBox(e.Error.Message, K1MessageBox.enumMsgType.ERR)
+        ElseIf Me.CurrentStep.ExitAfterCommit Then
+            Me.DialogResult = System.Windows.Forms.DialogResult.OK
+        End If
     End Sub
 
 #End Region
@@ -618,6 +644,7 @@ Public Class K1WizardBaseForm
 
     Private Sub K1WizardBaseForm_Load(sender As Object, e As System.EventArgs) Handles Me.Load
         Helper.FixFormHistroy(Me)
+        Me.m_objWizardJobHandler = Me.LoadJobHandler()
         AddHandler Me.ShowLoginChanged, AddressOf Me.ShowLogoutChanged
 
         ' These replace the colours set in the designer, so the header and content show plain
@@ -646,10 +673,10 @@ Public Class K1WizardBaseForm
     Public Sub ToggleStepEnabled(ByVal blnEnabled As Boolean)
         Me.btnNext.Enabled = blnEnabled
         Me.btnBack.Enabled = blnEnabled
-        Me.K1TitleBar1.CloseEnabled = blnEnabled
-        Me.K1TitleBar1.MaximizeEnabled = blnEnabled
-        Me.K1TitleBar1.MinimizeEnabled = blnEnabled
-        Me.K1TitleBar1.HelpEnabled = blnEnabled
+        Me.K1TitleBar1.EnableClose = blnEnabled
+        Me.K1TitleBar1.EnableMaximize = blnEnabled
+        Me.K1TitleBar1.EnableMinimize = blnEnabled
+        Me.K1TitleBar1.EnableHelp = blnEnabled
     End Sub
 
     Private Sub SetContextVisiblity()

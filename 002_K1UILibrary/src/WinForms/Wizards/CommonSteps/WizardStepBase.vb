@@ -31,6 +31,18 @@ Namespace WinForms.Wizards.CommonSteps
             CancelButton = 4
             Custom = 5
         End Enum
+
+        ''' <summary>
+        ''' How the step was opened. The wizard registers a step's bookmark when it shows an OpenNew step.
+        ''' </summary>
+        Public Enum FormStateNumbers
+            OpenNew = 0
+        End Enum
+
+        ''' <summary>The data a data step edits. Next leaves a data step only while IsValid is True.</summary>
+        Public Interface IBusinessObject
+            ReadOnly Property IsValid() As Boolean
+        End Interface
 #End Region
 
 #Region " Delegates "
@@ -81,6 +93,12 @@ Namespace WinForms.Wizards.CommonSteps
 
         Protected m_intHelpTopicId As Integer                                               ' Contains the help files topic id            
 
+        Protected m_eFormState As FormStateNumbers                                          ' how the step was opened (OpenNew unless set)
+        Protected m_objBookmark As WizardBookmark                                           ' the bookmark the step carries, if any
+        Protected m_blnIsDataStep As Boolean                                                ' Next needs a valid BusinessObject to leave the step
+        Protected m_objBusinessObject As IBusinessObject                                    ' the data the step edits
+        Protected m_objNextStepReplace As WizardStepBase                                    ' takes this step's place in the wizard when the user moves on
+
         ''' <summary>
         ''' This field is Shared: one value serves every step in the process. Any step that assigns
         ''' it changes MainDescription for all the others.
@@ -101,9 +119,8 @@ Namespace WinForms.Wizards.CommonSteps
             ' This call is required by the Windows Form Designer.
             InitializeComponent()
 
-            ' Defaults are: cacheable, all three buttons shown, and dirty. Only the Commit and
-            ' Return captions get text, so NextText and BackText return Nothing unless a derived
-            ' step sets them.
+            ' Defaults are: cacheable, all three buttons shown, and dirty, with a caption for each
+            ' button. A BackText of "Previous Step" leaves the Cancel button its own caption.
             Me.m_blnIsCacheable = True
             Me.m_blnShowNext = True
             Me.m_blnShowCommit = True
@@ -111,6 +128,8 @@ Namespace WinForms.Wizards.CommonSteps
 
             Me.m_strDescription = "No Description available"
             Me.m_strCommitText = "Commit"
+            Me.m_strNextText = "Next Step"
+            Me.m_strBackText = "Previous Step"
             Me.m_strReturnText = "Return"
 
             ' Fill makes the step take the whole area of the container that hosts it.
@@ -308,6 +327,36 @@ Namespace WinForms.Wizards.CommonSteps
             End Get
         End Property
 
+        Public ReadOnly Property FormState() As FormStateNumbers
+            Get
+                Return Me.m_eFormState
+            End Get
+        End Property
+
+        Public ReadOnly Property Bookmark() As WizardBookmark
+            Get
+                Return Me.m_objBookmark
+            End Get
+        End Property
+
+        Public ReadOnly Property IsDataStep() As Boolean
+            Get
+                Return Me.m_blnIsDataStep
+            End Get
+        End Property
+
+        Public ReadOnly Property BusinessObject() As IBusinessObject
+            Get
+                Return Me.m_objBusinessObject
+            End Get
+        End Property
+
+        Public ReadOnly Property NextStepReplace() As WizardStepBase
+            Get
+                Return Me.m_objNextStepReplace
+            End Get
+        End Property
+
 #End Region
 
 #Region " Overloaded Wizard Methods"
@@ -331,6 +380,11 @@ Namespace WinForms.Wizards.CommonSteps
 
         End Sub
 
+        ''' <summary>Shows the validation of the step's controls (their Validating events); called when Next finds the data not valid.</summary>
+        Public Overridable Sub ValidateControls()
+            Me.ValidateChildren()
+        End Sub
+
         ''' <summary>Determines if the step is valid</summary>
         Public Overridable Function ValidateStep() As Boolean
 
@@ -344,7 +398,8 @@ Namespace WinForms.Wizards.CommonSteps
         '''         default to the unwindstack method call
         ''' </remarks>
         Public Overridable Sub ReturnToHub(ByVal objStep As WizardStepBase)
-
+            ' Unwind the stack: this step becomes the wizard's first and only loaded step again.
+            objStep.MainForm.LoadFirstHubStep(Me, objStep.MainForm.Text)
         End Sub
 
         ''' <summary>Determines if the back processing should occur</summary>
@@ -392,7 +447,7 @@ Namespace WinForms.Wizards.CommonSteps
 
         ''' <summary>Called by the parent to abort a worker thread.</summary>
         Public Overridable Sub Abort()
-
+            Me.m_objAbortWait.Set()
         End Sub
 
 #End Region
@@ -471,8 +526,8 @@ Namespace WinForms.Wizards.CommonSteps
         '''     Returns nothing if no key is found
         ''' </remarks>
         Protected Function GetWizardJobValue(ByVal strKey As String) As Object
-            ' This always returns Nothing, whatever the key, so callers must handle Nothing.
-            Return Nothing
+            If Not MainForm.WizardJobHandler.Contains(strKey) Then Return Nothing
+            Return MainForm.WizardJobHandler(strKey)
         End Function
 
 #End Region
@@ -528,19 +583,26 @@ Namespace WinForms.Wizards.CommonSteps
 
         ''' <summary>This is used to pick a control to receive the focus attention.  Use this to pick a preferred order.</summary>
         Protected Sub SetActiveControl(ByVal eNextControlType As NextControlType, ByVal objCustomControl As Control)
+            Select Case eNextControlType
+                Case NextControlType.PrevButton : objCustomControl = MainForm.btnBack
+                Case NextControlType.NextButton : objCustomControl = MainForm.btnNext
+                Case NextControlType.CommitButton : objCustomControl = MainForm.btnCommit
+                Case NextControlType.CancelButton : objCustomControl = MainForm.btnCancel
+            End Select
+            objCustomControl.Focus()
         End Sub
 
 #Region "MsgBoxWithControl"
         Public Function K1MsgBox(ByVal strMessage As String, Optional ByVal eType As K1MessageBox.enumMsgType = K1MessageBox.enumMsgType.OK, Optional ByVal strLogFile As String = Nothing, Optional ByVal objAlign As System.Drawing.ContentAlignment = System.Drawing.ContentAlignment.MiddleCenter, Optional ByVal strDetails As String = Nothing) As K1MessageBox.enumMsgResult
-            ' The call is delegated to the host form, so it needs the same parenting as MainForm.
-            ' When arguments are left out, the box is OK-only, the text is centred, and there is
-            ' no log file and no details.
-            Return MainForm.K1MsgBox(strMessage, eType, strLogFile, objAlign, strDetails)
+            ' The box is shown on the host form's thread (also when a worker asks), so it needs the
+            ' same parenting as MainForm. When arguments are left out, the box is OK-only, the text
+            ' is centred, and there is no log file and no details.
+            Return CType(MainForm.Invoke(New MsgBoxHandler(AddressOf modUI.K1MsgBox), strMessage, eType, strLogFile, objAlign, strDetails), K1MessageBox.enumMsgResult)
         End Function
 
         Public Function K1MsgBox(ByVal strMessage As String, ByVal eType As K1MessageBox.enumMsgType, ByVal strTitle As String, ByVal strLogFile As String, ByVal objAlign As System.Drawing.ContentAlignment, Optional ByVal strDetails As String = Nothing) As K1MessageBox.enumMsgResult
             ' This overload adds a title. Every argument except the details must be supplied.
-            Return MainForm.K1MsgBox(strMessage, eType, strTitle, strLogFile, objAlign, strDetails)
+            Return CType(MainForm.Invoke(New MsgBoxHandler2(AddressOf modUI.K1MsgBox), strMessage, eType, strTitle, strLogFile, objAlign, strDetails), K1MessageBox.enumMsgResult)
         End Function
 
 #End Region
@@ -565,6 +627,11 @@ Namespace WinForms.Wizards.CommonSteps
 
         ''' <summary>determines which control should go neck after the pressed enter</summary>
         Private Sub NextControl(ByVal eNextControlType As NextControlType, ByVal objNextControl As Control, ByVal objEvent As System.Windows.Forms.KeyPressEventArgs)
+            ' On Enter, focus moves to the chosen button (or objNextControl for Custom).
+            If objEvent.KeyChar = ChrW(Keys.Enter) Then
+                SetActiveControl(eNextControlType, objNextControl)
+                objEvent.Handled = True
+            End If
         End Sub
 
         ''' <summary>SHIFTS the tab sequence</summary>
