@@ -9,6 +9,7 @@ Namespace WinForms.Common
 
   Partial Public Class K1DataGrid
     Inherits UserControl
+    Implements ISupportInitialize
 #Region " EVENTS "
     ''' <summary>
     ''' Raised only through the callback given to DelayKeyPressHandler, and only while
@@ -398,6 +399,69 @@ Namespace WinForms.Common
         ' overload. Matches after the first are ignored.
         Call Me.SelectAndDisplayRow(CInt(dtr(0).Item("RowNo")))
       End If
+    End Sub
+
+    ''' <summary>
+    ''' The row of the grid's current cell (the cursor), -1 when there is none. Setting it moves the
+    ''' cursor to that row, in the same column (the first when there is none).
+    ''' </summary>
+    Public Property CursorRowIndex() As Integer
+      Get
+        Return Me.DataGridView1.CurrentCellAddress.Y
+      End Get
+      Set(ByVal Value As Integer)
+        Me.DataGridView1.CurrentCell = Me.DataGridView1(Math.Max(Me.CursorColIndex, 0), Value)
+      End Set
+    End Property
+
+    ''' <summary>
+    ''' The column of the grid's current cell, -1 when there is none.
+    ''' </summary>
+    Public ReadOnly Property CursorColIndex() As Integer
+      Get
+        Return Me.DataGridView1.CurrentCellAddress.X
+      End Get
+    End Property
+
+    Private m_strTextDescriptionColumn As String
+    Private m_eTextGridMode As DataGridTextGridMode
+
+    ''' <summary>
+    ''' The name of the column that describes each row; Nothing for none.
+    ''' </summary>
+    Public Property TextDescriptionColumn() As String
+      Get
+        Return m_strTextDescriptionColumn
+      End Get
+      Set(ByVal Value As String)
+        m_strTextDescriptionColumn = Value
+      End Set
+    End Property
+
+    ''' <summary>
+    ''' SelectableRows makes the grid a read-only list whose rows are picked whole, one at a time.
+    ''' </summary>
+    Public Property TextGridMode() As DataGridTextGridMode
+      Get
+        Return m_eTextGridMode
+      End Get
+      Set(ByVal Value As DataGridTextGridMode)
+        m_eTextGridMode = Value
+        Me.DataGridView1.ReadOnly = True
+        Me.DataGridView1.SelectionMode = DataGridViewSelectionMode.FullRowSelect
+        Me.DataGridView1.MultiSelect = False
+      End Set
+    End Property
+
+    ''' <summary>
+    ''' A designer's BeginInit and EndInit go to the inner grid.
+    ''' </summary>
+    Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+      CType(Me.DataGridView1, ISupportInitialize).BeginInit()
+    End Sub
+
+    Public Sub EndInit() Implements ISupportInitialize.EndInit
+      CType(Me.DataGridView1, ISupportInitialize).EndInit()
     End Sub
 #End Region
 
@@ -1802,5 +1866,16 @@ Namespace WinForms.Common
 
   End Class
 
+
+End Namespace
+
+Namespace WinForms
+
+  ''' <summary>
+  ''' How a K1DataGrid shows text rows (K1DataGrid.TextGridMode).
+  ''' </summary>
+  Public Enum DataGridTextGridMode
+    SelectableRows
+  End Enum
 
 End Namespace
