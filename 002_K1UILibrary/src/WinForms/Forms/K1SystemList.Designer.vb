@@ -24,11 +24,11 @@ Partial Class K1SystemList
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.btnOK = New System.Windows.Forms.Button()
         Me.dgList = New K1UILibrary.WinForms.Common.K1DataGrid()
-        Me.dvgcServer = New System.Windows.Forms.DataGridViewColumn()
+        Me.dvgcServer = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.lblInfo = New System.Windows.Forms.Label()
         Me.panInfo = New System.Windows.Forms.Panel()
         Me.btnStop = New System.Windows.Forms.Button()
-        Me.DataGridView1 = New System.Windows.Forms.DataGridView()
+        Me.DataGridView1 = Me.dgList.DataGridView
         Me.Panel1.SuspendLayout()
         Me.Panel2.SuspendLayout()
         CType(Me.dgList, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -39,7 +39,9 @@ Partial Class K1SystemList
         '
         Me.Panel1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel1.Controls.Add(Me.dgList)
         Me.Panel1.Controls.Add(Me.Panel2)
+        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel1.Location = New System.Drawing.Point(0, 0)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(336, 248)
@@ -50,6 +52,7 @@ Partial Class K1SystemList
         Me.Panel2.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.Panel2.Controls.Add(Me.btnOK)
+        Me.Panel2.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.Panel2.Location = New System.Drawing.Point(4, 4)
         Me.Panel2.Name = "Panel2"
         Me.Panel2.Size = New System.Drawing.Size(328, 24)
@@ -67,6 +70,7 @@ Partial Class K1SystemList
         '
         Me.dgList.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.dgList.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgList.Location = New System.Drawing.Point(3, 4)
         Me.dgList.Name = "dgList"
         Me.dgList.Size = New System.Drawing.Size(328, 240)
@@ -143,7 +147,7 @@ Partial Class K1SystemList
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents btnOK As System.Windows.Forms.Button
     Friend WithEvents dgList As WinForms.Common.K1DataGrid
-    Friend WithEvents dvgcServer As System.Windows.Forms.DataGridViewColumn
+    Friend WithEvents dvgcServer As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents lblInfo As System.Windows.Forms.Label
     Friend WithEvents panInfo As System.Windows.Forms.Panel
     Friend WithEvents btnStop As System.Windows.Forms.Button

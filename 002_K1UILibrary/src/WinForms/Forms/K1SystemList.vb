@@ -104,8 +104,8 @@ Public Class K1SystemList
 
     Private Sub dgList_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgList.CellClick
 
-        ' dgList's cursor row is used as an index into DataGridView1, so both grids must list the
-        ' systems in the same order.
+        ' dgList's cursor row is used as an index into DataGridView1, which the designer sets to
+        ' dgList's own inner grid, so both name the same rows.
         DataGridView1.Rows(dgList.CursorRowIndex).Cells(0).Selected = True
         dgList.CursorRowIndex = dgList.CursorRowIndex
         m_strSystemName = DirectCast(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(0).Value, String)
