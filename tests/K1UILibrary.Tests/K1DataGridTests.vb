@@ -112,6 +112,20 @@ Public Class K1DataGridTests
   End Sub
 
   <Fact>
+  Public Sub CursorAndTextGridMode_MoveTheCurrentRowAndPickRowsWholeAndOneAtATime()
+    m_objGrid.ReadOnly = False
+    m_objGrid.SelectionMode = DataGridViewSelectionMode.CellSelect
+    m_objGrid.TextGridMode = K1UILibrary.WinForms.DataGridTextGridMode.SelectableRows
+    Assert.True(m_objGrid.ReadOnly)
+    Assert.False(m_objGrid.MultiSelect)
+
+    m_objGrid.CurrentCell = m_objGrid.Rows(1).Cells(2)
+    Assert.Equal({1, 2}, {m_objGrid.CursorRowIndex, m_objGrid.CursorColIndex})
+    m_objGrid.CursorRowIndex = 3
+    Assert.Equal({3, 2, 3}, {m_objGrid.CursorRowIndex, m_objGrid.CursorColIndex, m_objGrid.SelectedRow})
+  End Sub
+
+  <Fact>
   Public Sub DelayedKeyPress_SelectsTheMatchingRowAndFiresOncePerBurstWithItsKeys()
     m_objGrid.UseDelayedKeyPress = True
     m_objGrid.MatchDelayedKeyPress = True
