@@ -41,9 +41,9 @@ Partial Class K1ProxyAuth
         Me.K1GradientPanel1.Controls.Add(Me.lblMsg)
         Me.K1GradientPanel1.Controls.Add(Me.btnOK)
         Me.K1GradientPanel1.Controls.Add(Me.btnCancel)
-        Me.K1GradientPanel1.Location = New System.Drawing.Point(400, 1)
+        Me.K1GradientPanel1.Location = New System.Drawing.Point(0, 22)
         Me.K1GradientPanel1.Name = "K1GradientPanel1"
-        Me.K1GradientPanel1.Size = New System.Drawing.Size(73, 254)
+        Me.K1GradientPanel1.Size = New System.Drawing.Size(472, 254)
         Me.K1GradientPanel1.TabIndex = 3
         '
         'lblMsg
@@ -129,7 +129,7 @@ Partial Class K1ProxyAuth
         '
         'K1ProxyAuth
         '
-        Me.ClientSize = New System.Drawing.Size(472, 200)
+        Me.ClientSize = New System.Drawing.Size(472, 276)
         Me.Controls.Add(Me.chkSave)
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.Label2)
