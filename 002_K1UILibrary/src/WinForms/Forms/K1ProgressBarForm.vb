@@ -197,10 +197,12 @@ Public Class K1ProgressBarForm
     ' ---------------------------------------------------------------------------------------
     Public Sub SetCancel(ByVal blnUse As Boolean)
 
-        ' Both layouts keep a 28-pixel left margin and leave 24 pixels on the right. With cancel:
-        ' 28 + 228 = 256 in a 280-wide client area. Without cancel: 28 + 312 = 340 in a 364-wide
-        ' client area.
+        ' Both layouts keep a 28-pixel left margin. With cancel: 28 + 228 = 256, then the button
+        ' (270 to 378) in the designer's 408-wide client area. Without cancel: 28 + 312 = 340 in a
+        ' 364-wide client area. The size is set first, as the anchored bar stretches with it.
         If blnUse = True Then
+
+            Me.ClientSize = New System.Drawing.Size(408, 118)
 
             Me.Label1.Left = 28
             Me.Label1.Width = 228
@@ -211,9 +213,9 @@ Public Class K1ProgressBarForm
             Me.K1ProgressBar1.Left = 28
             Me.K1ProgressBar1.Width = 228
 
-            Me.ClientSize = New System.Drawing.Size(280, 118)
-
         Else
+
+            Me.ClientSize = New System.Drawing.Size(364, 118)
 
             Me.btnCancel.Enabled = False
             Me.btnCancel.Visible = False
@@ -223,8 +225,6 @@ Public Class K1ProgressBarForm
 
             Me.K1ProgressBar1.Left = 28
             Me.K1ProgressBar1.Width = 312
-
-            Me.ClientSize = New System.Drawing.Size(364, 118)
 
         End If
 
