@@ -53,7 +53,16 @@ Public Class K1SQLServerList
         End Get
     End Property
 
+    ''' <summary>
+    ''' The list shows the servers that answer when the form loads.
+    ''' </summary>
+    Private Sub K1SQLServerList_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        lbServers.Items.AddRange(GetServers())
+    End Sub
+
     Private Sub btnSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelect.Click
+        ' OK tells the caller a server was chosen; Close and Escape give Cancel.
+        Me.DialogResult = DialogResult.OK
         Me.Close()
     End Sub
 
@@ -68,14 +77,28 @@ Public Class K1SQLServerList
 
     Public Shared Function GetServers() As String()
 
+        Dim dsTempTable As System.Data.DataTable = Nothing
+        Try
+            Dim arrSQLServerEnv As System.Data.Sql.SqlDataSourceEnumerator = System.Data.Sql.SqlDataSourceEnumerator.Instance
+            ' Blocks while the network is queried. The set of instances that reply can differ from one
+            ' call to the next.
+            dsTempTable = arrSQLServerEnv.GetDataSources
+        Catch ex As NotImplementedException
+            ' Mono has no enumerator: no server answers, so the list stays empty.
+        End Try
+        Return GetServers(dsTempTable)
+
+    End Function
+
+    ''' <summary>
+    ''' The "server\instance" names of the enumerator's rows.
+    ''' </summary>
+    Private Shared Function GetServers(ByVal dsTempTable As System.Data.DataTable) As String()
+
         ' Starts empty, so when no servers answer the result is a zero-length array, never
         ' Nothing.
         Dim arrServers(-1) As String
 
-        Dim arrSQLServerEnv As System.Data.Sql.SqlDataSourceEnumerator = System.Data.Sql.SqlDataSourceEnumerator.Instance
-        ' Blocks while the network is queried. The set of instances that reply can differ from one
-        ' call to the next.
-        Dim dsTempTable As System.Data.DataTable = arrSQLServerEnv.GetDataSources
         If Not dsTempTable Is Nothing Then
 
             Dim rwData As System.Data.DataRow
