@@ -102,6 +102,8 @@ Public Class K1MessageBox
             ' Without details the message is allowed five times its height plus the button strip.
             ' Example: 26 * 5 + 32 = 162.
             lngHeight = Me.lblMessage.Height * 5 + Me.panButtons.Height '5 x char + button
+            ' The message takes all of that height, not just its designer height of one line.
+            Me.lblMessage.Dock = DockStyle.Fill
         End If
 
         ' Don't think we need a form wider than 300 chars!

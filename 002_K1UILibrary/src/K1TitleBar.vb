@@ -171,7 +171,8 @@ Public Class K1TitleBar
     Private Sub TitleBar_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp, lblTitle.MouseUp, panIcon.MouseUp, FlowLayoutPanel1.MouseUp
         m_blnMoving = False
     End Sub
-    Private Sub lblTitle_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lblTitle_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
+        ' Also the bar's own double-click, which Mono hands it while the title is disabled (maximized).
         ' This only toggles between Normal and Maximized, and only while maximize is in use. A
         ' minimized form is left alone.
         Select Case GetWindowState()

@@ -92,6 +92,21 @@ Public Class K1DataGridTests
   End Sub
 
   <Fact>
+  Public Sub RowSearch_TheSelectedRowIsBroughtIntoView()
+    Dim objTable As DataTable = CType(m_objGrid.DataSource, DataView).Table
+    For intRow As Integer = 5 To 19
+      objTable.Rows.Add(intRow, 100 + intRow, "Row" & intRow)
+    Next
+    m_objForm.Height = 200
+    Application.DoEvents()
+    Assert.False(m_objGrid.Rows(15).Displayed)
+    m_objGrid.SelectAndDisplayRow(15)
+    Application.DoEvents()
+    Assert.True(m_objGrid.Rows(15).Displayed)
+    Assert.Equal(15, m_objGrid.SelectedRow)
+  End Sub
+
+  <Fact>
   Public Sub RowSearch_NoMatchWrapAroundAndNoSelection()
     m_objGrid.SelectAndDisplayRow(1)
     Assert.Empty(m_objGrid.FindRows("Name", "zz"))

@@ -65,6 +65,20 @@ Public Class K1MessageBoxTests
     End Sub
 
     <Fact>
+    Public Sub AMessageOfFourLinesShowsWhole()
+        Dim strText As String = String.Join(vbCrLf, {"One", "Two", "Three", "Four"})
+        Dim intNeeded, intShown As Integer
+        WithBox(Function() modUI.K1MsgBox(strText),
+                Sub(objBox)
+                    Dim objLabel As Control = Find(objBox, "lblMessage")
+                    intNeeded = TextRenderer.MeasureText(strText, objLabel.Font, objLabel.Size, TextFormatFlags.WordBreak).Height
+                    intShown = Math.Min(objLabel.Height, objLabel.Parent.ClientSize.Height - objLabel.Top)
+                    objBox.Close()
+                End Sub)
+        Assert.InRange(intNeeded, 1, intShown)
+    End Sub
+
+    <Fact>
     Public Sub DetailsExpandOnShowCollapseWithTheFormAndAreHiddenWithout()
         Dim intHeights(3) As Integer
         WithBox(Function() modUI.K1MsgBox("Message", K1MessageBox.enumMsgType.OK, Nothing, ContentAlignment.MiddleLeft, "The details"),

@@ -47,6 +47,19 @@ Public Class K1ProgressBarTests
     End Sub
 
     <Fact>
+    Public Sub IncrementalSquaresAndTheGradientShowOnlyTheFirstValuePlaces()
+        Using objBar As K1ProgressBar = NewBar(K1ProgressBar.enumProgressBarType.INCREMENTAL)
+            objBar.ShapeToDraw = K1ProgressBar.enumElementStyle.SQUARE
+            objBar.Value = 1
+            Assert.Equal("100", Lit(objBar))
+            objBar.ForeColor2 = Color.Red
+            objBar.UseGradientBlend = True
+            objBar.Value = 2
+            Assert.Equal("110", Lit(objBar))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub StepAndIncrementStayWithinTheRange()
         Using objBar As New K1ProgressBar()
             objBar.Minimum = 2

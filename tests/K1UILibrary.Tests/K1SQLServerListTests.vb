@@ -35,6 +35,17 @@ Public Class K1SQLServerListTests
     End Sub
 
     <Fact>
+    Public Sub TheControlsLieBelowTheTitleBarAndInsideTheForm()
+        Using objForm As New K1SQLServerList
+            Dim intTitleBottom As Integer = Find(Of Control)(objForm, "K1TitleBar1").Bottom
+            For Each strName As String In {"lbServers", "btnSelect", "btnClose"}
+                Dim objControl As Control = objForm.Controls(strName)
+                Assert.InRange(objControl.Top, intTitleBottom, objForm.ClientSize.Height - objControl.Height)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub OnlyANamedInstanceGetsItsSuffix()
         Dim objTable As New DataTable
         objTable.Columns.Add("ServerName")

@@ -36,12 +36,14 @@ Friend Class TestStorage
     End Property
 End Class
 
-''' <summary>First step: no Back; exposes the step helpers.</summary>
+''' <summary>First step: no Back; exposes the step helpers; notes the job's Name in its Load.</summary>
 Friend Class StepA
     Inherits WizardStepBase
+    Public LoadedName As Object
     Public Sub New()
         m_blnShowBack = False
         m_strDescription = "Step A"
+        AddHandler Load, Sub() LoadedName = GetWizardJobValue("Name")
     End Sub
     Protected Overrides Function CreateNextInstance() As WizardStepBase
         Return New StepB
@@ -118,6 +120,10 @@ Friend Class TestWizard
     End Sub
     Protected Overrides Function LoadJobHandler() As IWizardStorage
         Return Storage
+    End Function
+    ''' <summary>A command key, as Mono hands Alt+arrows to the form (KeyDown never sees them).</summary>
+    Public Function Cmd(ByVal eKeys As Keys) As Boolean
+        Return ProcessCmdKey(New Message, eKeys)
     End Function
     Public ReadOnly Property Current() As Control
         Get
@@ -220,13 +226,16 @@ Public Class K1WizardBaseFormTests
             Assert.Same(objB, objWizard.Current)
             Assert.Equal(1, objB.Validations)
             objB.Box.Text = "Ann"
-            objWizard.Key(Keys.Alt Or Keys.Right)
+            objWizard.Cmd(Keys.Alt Or Keys.Right)
             objWizard.WaitFor(Of StepC)()
             Assert.Equal("Cancel,Previous Step,Commit", objWizard.Buttons())
             objWizard.Key(Keys.Back)
             Assert.Same(objB, objWizard.WaitFor(Of StepB)())
-            objWizard.Key(Keys.Alt Or Keys.Left)
+            objWizard.Cmd(Keys.Alt Or Keys.Left)
             objWizard.WaitFor(Of StepA)()
+            ' The first step has no Back: Alt+Left is taken and does nothing
+            Assert.True(objWizard.Cmd(Keys.Alt Or Keys.Left))
+            Assert.IsType(Of StepA)(objWizard.Current)
         End Using
     End Sub
 
@@ -294,7 +303,10 @@ Public Class K1WizardBaseFormTests
     <Fact>
     Public Sub StepsReadTheJobStorageTheWizardLoads()
         Using objWizard As New TestWizard
+            objWizard.Storage("Name") = "Cy"
+            Dim objA As StepA = CType(objWizard.Current, StepA)
             Dim objC As StepC = objWizard.Walk("Bea")
+            Assert.Equal("Cy", objA.LoadedName)
             Assert.Same(objWizard.Storage, objWizard.WizardJobHandler)
             Assert.Equal("Bea", objC.Job("Name"))
             Assert.Null(objC.Job("Missing"))

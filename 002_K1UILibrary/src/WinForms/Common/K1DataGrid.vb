@@ -376,8 +376,10 @@ Namespace WinForms.Common
       If intRowIndex = -1 Then Exit Sub
       Dim dgr As DataGridViewRow = Me.DataGridView1.Rows(intRowIndex)
       If IsNothing(dgr) = False Then
+        ' The cursor moves to the row, which brings it into view (Mono does not scroll to
+        ' FirstDisplayedScrollingRowIndex below).
+        Me.CursorRowIndex = intRowIndex
         ' Clearing first leaves only the target row selected, even when MultiSelect is True.
-        ' Setting Selected does not move CurrentCell, so CurrentRow can still point elsewhere.
         Me.DataGridView1.ClearSelection()
         dgr.Selected = True
         ' Makes the row the first one shown, rather than just scrolling it into view.

@@ -449,6 +449,9 @@ Namespace WinForms.Common
 
             End If
 
+            ' The places of the first Value shapes, from the first to the last
+            Dim objSpan As Rectangle = Rectangle.Union(New Rectangle(CalculateItemPosition(1), New Size(ShapeWidth, ShapeHeight)), New Rectangle(CalculateItemPosition(intCurrentValue), New Size(ShapeWidth, ShapeHeight)))
+
             ' Vertical blend with ForeColor at the top and ForeColor2 at the bottom over the whole
             ' client area. Positions must start at 0, end at 1 and match Colors in length, or
             ' InterpolationColors rejects the blend.
@@ -466,17 +469,12 @@ Namespace WinForms.Common
             End If
 
             ' gradBrush is assigned only under this same flag, so it is never used unassigned. In
-            ' gradient mode the whole client area is filled whatever Value or ShapeToDraw is.
+            ' gradient mode the span of the first Value places is filled whatever ShapeToDraw is.
             If blnIsGradient Then
                 'draw with brush
-                objGraphic.FillRectangle(gradBrush, ClientRectangle)
+                objGraphic.FillRectangle(gradBrush, objSpan)
             Else
                 Select Case m_eShapeToDraw
-                    ' SQUARE fills the whole client area instead of drawing separate squares.
-                    Case enumElementStyle.SQUARE
-                        'just draw a square surface
-                        objGraphic.FillRectangle(New SolidBrush(objColor), ClientRectangle)
-
                     ' Value is not capped at ShapeCount, so shapes past the control's width are
                     ' clipped by the paint area.
                     Case enumElementStyle.RECTANGLE
@@ -488,21 +486,21 @@ Namespace WinForms.Common
                             DrawShape(objGraphic, Me.m_eShapeToDraw, objPoint.X, objPoint.Y, ShapeWidth(), ShapeHeight(), objColor)
                         Next
 
-                    Case enumElementStyle.CIRCLE
+                    Case enumElementStyle.SQUARE, enumElementStyle.CIRCLE
 
 
-                        'draw out the required number of circles
+                        'draw out the required number of squares or circles
                         For i = 1 To intCurrentValue
 
                             objPoint = CalculateItemPosition(i)
-                            ' Circles use the square overload with ShapeWidth as the diameter, so
-                            ' ShapeHeight has no effect here.
+                            ' Squares and circles use the square overload with ShapeWidth as the
+                            ' side or diameter, so ShapeHeight has no effect here.
                             DrawShape(objGraphic, Me.m_eShapeToDraw, objPoint.X, objPoint.Y, ShapeWidth(), objColor)
                         Next
 
                     Case enumElementStyle.SOLID
                         'one block over the places of the first Value shapes
-                        objGraphic.FillRectangle(New SolidBrush(objColor), Rectangle.Union(New Rectangle(CalculateItemPosition(1), New Size(ShapeWidth, ShapeHeight)), New Rectangle(CalculateItemPosition(intCurrentValue), New Size(ShapeWidth, ShapeHeight))))
+                        objGraphic.FillRectangle(New SolidBrush(objColor), objSpan)
 
                     Case enumElementStyle.SLIDER
                         'only the shape at Value

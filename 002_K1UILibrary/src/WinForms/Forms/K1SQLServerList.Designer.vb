@@ -29,7 +29,7 @@ Partial Class K1SQLServerList
         '
         Me.lbServers.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom), System.Windows.Forms.AnchorStyles)
         Me.lbServers.ItemHeight = 14
-        Me.lbServers.Location = New System.Drawing.Point(6, 12)
+        Me.lbServers.Location = New System.Drawing.Point(6, 34)
         Me.lbServers.Name = "lbServers"
         Me.lbServers.Size = New System.Drawing.Size(240, 256)
         Me.lbServers.Sorted = True
@@ -38,7 +38,7 @@ Partial Class K1SQLServerList
         'btnSelect
         '
         Me.btnSelect.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnSelect.Location = New System.Drawing.Point(258, 12)
+        Me.btnSelect.Location = New System.Drawing.Point(258, 34)
         Me.btnSelect.Name = "btnSelect"
         Me.btnSelect.Size = New System.Drawing.Size(128, 24)
         Me.btnSelect.TabIndex = 1
@@ -48,7 +48,7 @@ Partial Class K1SQLServerList
         '
         Me.btnClose.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.btnClose.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.btnClose.Location = New System.Drawing.Point(258, 44)
+        Me.btnClose.Location = New System.Drawing.Point(258, 66)
         Me.btnClose.Name = "btnClose"
         Me.btnClose.Size = New System.Drawing.Size(128, 24)
         Me.btnClose.TabIndex = 2
@@ -56,7 +56,7 @@ Partial Class K1SQLServerList
         '
         'K1SQLServerList
         '
-        Me.ClientSize = New System.Drawing.Size(394, 280)
+        Me.ClientSize = New System.Drawing.Size(394, 302)
         Me.Controls.Add(Me.btnClose)
         Me.Controls.Add(Me.btnSelect)
         Me.Controls.Add(Me.lbServers)

@@ -411,6 +411,8 @@ Public Class K1WizardBaseForm
         Me.m_colLoadedSteps = (New K1Library.FrameworkCollections.K1Collection(Of WizardStepBase)())
         Me.m_intCurrentStep = 0
         Me.Text = strTitle
+        ' The program's job storage, before the step's Load (which under Mono comes before the form's)
+        If Me.m_objWizardJobHandler Is Nothing Then Me.m_objWizardJobHandler = Me.LoadJobHandler()
 
         ' Create the first step
         ' Add the first step into the collection
@@ -638,13 +640,25 @@ Public Class K1WizardBaseForm
         End If
     End Sub
 
+    ''' <summary>
+    ''' Mono takes Alt+Left and Alt+Right for its own focus moves before KeyDown sees them, so they
+    ''' go to the quick keys from here.
+    ''' </summary>
+    Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
+        If keyData = (Keys.Alt Or Keys.Left) OrElse keyData = (Keys.Alt Or Keys.Right) Then
+            Me.K1WizardBaseForm_KeyDown(Me, New KeyEventArgs(keyData))
+            Return True
+        End If
+        Return MyBase.ProcessCmdKey(msg, keyData)
+    End Function
+
 #End Region
 
 #Region " Form Events "
 
     Private Sub K1WizardBaseForm_Load(sender As Object, e As System.EventArgs) Handles Me.Load
         Helper.FixFormHistroy(Me)
-        Me.m_objWizardJobHandler = Me.LoadJobHandler()
+        If Me.m_objWizardJobHandler Is Nothing Then Me.m_objWizardJobHandler = Me.LoadJobHandler()
         AddHandler Me.ShowLoginChanged, AddressOf Me.ShowLogoutChanged
 
         ' These replace the colours set in the designer, so the header and content show plain
