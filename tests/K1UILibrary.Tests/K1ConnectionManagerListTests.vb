@@ -178,6 +178,18 @@ Public Class K1ConnectionManagerListTests
     Assert.Null(objList.ServerName)
   End Sub
 
+  <Fact>
+  Public Sub ADirectoryThatDoesNotAnswer_IsToldToTheUserAndTheListStaysOpenAndEmpty()
+    Dim objList As New K1ConnectionManagerList("127.0.0.1:" & FreePort() & "/ou=Servers,dc=k1,dc=test")
+    Dim strTold As String = Nothing
+    Assert.Empty(ShowList(objList, Sub()
+                                     Dim objBox As Form = Application.OpenForms.OfType(Of K1UILibrary.K1MessageBox)().First()
+                                     strTold = objBox.Controls.Find("lblMessage", True)(0).Text
+                                     objBox.Close()
+                                   End Sub, Function() Application.OpenForms.OfType(Of K1UILibrary.K1MessageBox)().Any()))
+    Assert.EndsWith(vbCrLf & "Connection Manager", strTold)
+  End Sub
+
   ''' <summary>
   ''' 127.0.0.2 answers at once; 127.0.0.4 takes the call and answers only after Stop.
   ''' </summary>

@@ -36,9 +36,28 @@ Friend Class TestStorage
     End Property
 End Class
 
+''' <summary>A test step: logs its loaded hooks to the wizard; Replacement is its NextStepReplace.</summary>
+Friend Class TestStep
+    Inherits WizardStepBase
+    Public WriteOnly Property Replacement() As WizardStepBase
+        Set(ByVal value As WizardStepBase)
+            m_objNextStepReplace = value
+        End Set
+    End Property
+    Protected Overrides Sub OnFirstStepLoaded()
+        CType(MainForm, TestWizard).Log.Add(Me.GetType().Name & " first")
+    End Sub
+    Protected Overrides Sub OnNextStepLoaded(ByVal sender As WizardStepBase, ByVal e As EventArgs)
+        CType(MainForm, TestWizard).Log.Add(Me.GetType().Name & " next")
+    End Sub
+    Protected Overrides Sub OnPreviousStepLoaded(ByVal sender As WizardStepBase, ByVal e As EventArgs)
+        CType(MainForm, TestWizard).Log.Add(Me.GetType().Name & " previous")
+    End Sub
+End Class
+
 ''' <summary>First step: no Back; exposes the step helpers; notes the job's Name in its Load.</summary>
 Friend Class StepA
-    Inherits WizardStepBase
+    Inherits TestStep
     Public LoadedName As Object
     Public Sub New()
         m_blnShowBack = False
@@ -65,7 +84,7 @@ End Class
 
 ''' <summary>Data step with a bookmark: valid once its box holds text, which it saves to the job storage.</summary>
 Friend Class StepB
-    Inherits WizardStepBase
+    Inherits TestStep
     Implements WizardStepBase.IBusinessObject
     Public Box As New TextBox
     Public Validations As Integer
@@ -91,7 +110,7 @@ End Class
 
 ''' <summary>Last step: Commit only; its save waits for Gate and fails while Fail is set.</summary>
 Friend Class StepC
-    Inherits WizardStepBase
+    Inherits TestStep
     Public Gate As New Threading.ManualResetEvent(True)
     Public Fail As Boolean
     Public Sub New()
@@ -114,6 +133,7 @@ End Class
 Friend Class TestWizard
     Inherits K1WizardBaseForm
     Public Storage As New TestStorage
+    Public Log As New List(Of String)
     Public Sub New()
         ApplicationName = "Test"
         LoadFirstHubStep(New StepA, "Test wizard")
@@ -121,6 +141,12 @@ Friend Class TestWizard
     Protected Overrides Function LoadJobHandler() As IWizardStorage
         Return Storage
     End Function
+    Public Overrides Sub ShowAboutBox()
+        Log.Add("about")
+    End Sub
+    Protected Overrides Sub LogOut()
+        Log.Add("log out")
+    End Sub
     ''' <summary>A command key, as Mono hands Alt+arrows to the form (KeyDown never sees them).</summary>
     Public Function Cmd(ByVal eKeys As Keys) As Boolean
         Return ProcessCmdKey(New Message, eKeys)
@@ -236,6 +262,81 @@ Public Class K1WizardBaseFormTests
             ' The first step has no Back: Alt+Left is taken and does nothing
             Assert.True(objWizard.Cmd(Keys.Alt Or Keys.Left))
             Assert.IsType(Of StepA)(objWizard.Current)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheLoadedEventsAndTheStepsHooksFollowFirstNextAndBack()
+        Using objWizard As New TestWizard
+            AddHandler objWizard.FirstStepLoaded, Sub() objWizard.Log.Add("first")
+            AddHandler objWizard.NextStepLoaded, Sub(s, e) objWizard.Log.Add("next " & s.GetType().Name)
+            AddHandler objWizard.PreviousStepLoaded, Sub(s, e) objWizard.Log.Add("previous " & s.GetType().Name)
+            objWizard.Show()
+            objWizard.PerformClickNextButton()
+            objWizard.WaitFor(Of StepB)()
+            objWizard.PerformClickPreviousButton()
+            objWizard.WaitFor(Of StepA)()
+            objWizard.LoadFirstHubStep(New StepC, "Again")
+            Assert.Equal({"StepA first", "next StepB", "StepB next", "previous StepA", "StepA previous", "first", "StepC first"}, objWizard.Log)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NextFromAStepWithAReplacementShowsTheReplacementInItsPlace()
+        Using objWizard As New TestWizard
+            objWizard.Show()
+            Dim objA As StepA = CType(objWizard.Current, StepA)
+            objWizard.PerformClickNextButton()
+            Dim objB As StepB = objWizard.WaitFor(Of StepB)()
+            objB.Box.Text = "Ann"
+            Dim objForB As New StepC
+            objB.Replacement = objForB
+            objWizard.PerformClickNextButton()
+            Assert.Same(objForB, objWizard.WaitFor(Of StepC)())
+            Assert.Equal(2, objWizard.Count)
+            objWizard.PerformClickPreviousButton()
+            Assert.Same(objA, objWizard.WaitFor(Of StepA)())
+            ' With the step after it already loaded
+            Dim objForA As New StepA
+            objA.Replacement = objForA
+            objWizard.PerformClickNextButton()
+            Assert.Same(objForA, objWizard.WaitFor(Of StepA)())
+            Assert.Equal(2, objWizard.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheHeadersMenuOffersAboutAndLogOutWhenAskedAndRunsThem()
+        Using objWizard As New TestWizard
+            objWizard.Show()
+            Dim objHeader As Control = objWizard.Controls.Find("panHeader", True)(0)
+            Dim objMenu As ContextMenuStrip = objHeader.ContextMenuStrip
+            Dim objWndProc = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Dim RightClick = Sub()
+                                 Dim objAt As Point = objHeader.PointToScreen(New Point(10, 80))
+                                 objWndProc.Invoke(objHeader, {Message.Create(objHeader.Handle, &H7B, objHeader.Handle, New IntPtr(objAt.Y << 16 Or objAt.X))})
+                                 Application.DoEvents()
+                             End Sub
+            RightClick()
+            Assert.False(objMenu IsNot Nothing AndAlso objMenu.Visible)
+            objWizard.AboutBox = True
+            RightClick()
+            Assert.Equal({True, False}, (From objItem As ToolStripItem In objMenu.Items Select objItem.Visible).ToArray())
+            objMenu.Items(0).PerformClick()
+            objMenu.Close()
+            objWizard.AboutBox = False
+            objWizard.ShowLogOut = True
+            RightClick()
+            Assert.Equal({False, True}, (From objItem As ToolStripItem In objMenu.Items Select objItem.Visible).ToArray())
+            objMenu.Items(1).PerformClick()
+            Assert.Equal({"StepA first", "about", "log out"}, objWizard.Log)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ApplicationVersionIsTheProgramsVersion()
+        Using objWizard As New TestWizard
+            Assert.Equal(Reflection.Assembly.GetEntryAssembly().GetName().Version.ToString(), objWizard.ApplicationVersion)
         End Using
     End Sub
 

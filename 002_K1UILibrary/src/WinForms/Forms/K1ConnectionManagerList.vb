@@ -50,7 +50,13 @@ Public Class K1ConnectionManagerList
 
 #Region "Low-end Activity"
     Private Sub frmList_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' While the list is open, an exception on its thread is told to the user
+        AddHandler Application.ThreadException, AddressOf ProcessUnhandledException
         StartBroadcast()
+    End Sub
+
+    Private Sub frmList_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        RemoveHandler Application.ThreadException, AddressOf ProcessUnhandledException
     End Sub
 #End Region
 
@@ -144,7 +150,7 @@ Public Class K1ConnectionManagerList
     ''' The signature matches ThreadExceptionEventHandler.
     ''' </summary>
     Private Sub ProcessUnhandledException(ByVal sender As Object, ByVal e As System.Threading.ThreadExceptionEventArgs)
-
+        ProcessException(e.Exception, Me.Text)
     End Sub
 
     Private Sub dgList_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgList.CellDoubleClick

@@ -147,6 +147,7 @@ Partial Class K1WizardBaseForm
         'panHeader
         '
         Me.panHeader.BackColor = System.Drawing.Color.White
+        Me.panHeader.ContextMenuStrip = Me.ContextMenuStrip1
         Me.panHeader.Controls.Add(Me.pbImage)
         Me.panHeader.Controls.Add(Me.lblDescription)
         Me.panHeader.Controls.Add(Me.btnBookmark)

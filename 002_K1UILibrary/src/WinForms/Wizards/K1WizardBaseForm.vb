@@ -111,7 +111,7 @@ Public Class K1WizardBaseForm
     
     Public ReadOnly Property ApplicationVersion As String
         Get
-            Return System.Reflection.Assembly.GetEntryAssembly().FullName.Split(", ")(1).Replace("Version=", "")
+            Return System.Reflection.Assembly.GetEntryAssembly().FullName.Split({", "}, StringSplitOptions.None)(1).Replace("Version=", "")
         End Get
     End Property
 
@@ -235,8 +235,8 @@ Public Class K1WizardBaseForm
         ' Fire the events off to the BGW's and let them take care of reloading the screen
         ' and set the WizardStep control to the new WizardStep object
 
-        ' Fire the NextStep BGW Event to process this
-        Me.bwLoadNextStep.RunWorkerAsync(objNextStep)
+        ' Fire the NextStep (or PreviousStep) BGW Event to process this
+        Helper.IIf(Of BackgroundWorker)(blnForward, Me.bwLoadNextStep, Me.bwLoadPreviousStep).RunWorkerAsync(objNextStep)
 
     End Sub
 
@@ -350,8 +350,9 @@ Public Class K1WizardBaseForm
             ' Before loading the next step, does the current step have a post replace
             ' substitution
             If .NextStepReplace IsNot Nothing Then
-                ' Yes - remove the current step
-                Me.m_colLoadedSteps.RemoveAt(Me.m_intCurrentStep)
+                ' Yes - it takes the current step's place, and is the step that Next moves to
+                Me.m_colLoadedSteps(Me.m_intCurrentStep) = .NextStepReplace
+                Me.m_intCurrentStep -= 1
             End If
         End With
 
@@ -420,6 +421,8 @@ Public Class K1WizardBaseForm
 
         ' Load the first user control into the control
         Me.LoadStep(Nothing, objStep)
+        RaiseEvent FirstStepLoaded()
+        objStep.OnFirstStepLoaded()
 
     End Sub
     Private Sub RevertToBookmark()
@@ -528,6 +531,15 @@ Public Class K1WizardBaseForm
         ' And the wait cursor
         Application.UseWaitCursor = False
         Me.Cursor = Cursors.Default
+
+        ' Tell the program and the step now shown
+        If sender Is Me.bwLoadNextStep Then
+            RaiseEvent NextStepLoaded(Me.CurrentStep, EventArgs.Empty)
+            Me.CurrentStep.OnNextStepLoaded(Me.CurrentStep, EventArgs.Empty)
+        Else
+            RaiseEvent PreviousStepLoaded(Me.CurrentStep, EventArgs.Empty)
+            Me.CurrentStep.OnPreviousStepLoaded(Me.CurrentStep, EventArgs.Empty)
+        End If
 
     End Sub
 
@@ -695,7 +707,14 @@ Public Class K1WizardBaseForm
 
     Private Sub SetContextVisiblity()
         ' Set the visiblity of the menu items
+        Me.AboutToolStripMenuItem.Visible = Me.m_blnShowAboutBox
         Me.LogOutToolStripMenuItem.Visible = Me.m_blnShowLogOut
+    End Sub
+
+    Private Sub ContextMenuStrip1_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip1.Opening
+        ' Only the items the program asks for; with neither, no menu
+        Me.SetContextVisiblity()
+        e.Cancel = Not (Me.m_blnShowAboutBox OrElse Me.m_blnShowLogOut)
     End Sub
 
 #End Region

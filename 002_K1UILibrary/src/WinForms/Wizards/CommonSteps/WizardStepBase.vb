@@ -455,15 +455,15 @@ Namespace WinForms.Wizards.CommonSteps
 #Region " Wizard Events "
 
         ''' <summary>Called when a the Previous Step is completed</summary>
-        Protected Overridable Sub OnPreviousStepLoaded(ByVal sender As WizardStepBase, ByVal e As EventArgs)
+        Protected Friend Overridable Sub OnPreviousStepLoaded(ByVal sender As WizardStepBase, ByVal e As EventArgs)
 
         End Sub
 
-        Protected Overridable Sub OnNextStepLoaded(ByVal sender As WizardStepBase, ByVal e As EventArgs)
+        Protected Friend Overridable Sub OnNextStepLoaded(ByVal sender As WizardStepBase, ByVal e As EventArgs)
 
         End Sub
 
-        Protected Overridable Sub OnFirstStepLoaded()
+        Protected Friend Overridable Sub OnFirstStepLoaded()
 
         End Sub
 
