@@ -84,10 +84,10 @@ Class clsEncryption
 
     'if the IV is being prepended, prepend it without encrypting
     If (m_blnUseDefaultIV = False) Then
-      strPrefix = GetStringFromLittleEndianBytes(m_objCipher.IV)
+      strPrefix = Convert.ToBase64String(m_objCipher.IV) & ChrW(&H4)
     End If
 
-    Return strPrefix & GetStringFromLittleEndianBytes(arrCipherText)
+    Return strPrefix & Convert.ToBase64String(arrCipherText)
 
   End Function
 
@@ -161,7 +161,7 @@ Class clsEncryption
       strPartTwo = strCipherText.Substring(interSplitResult + 1, _
        strCipherText.Length - (interSplitResult + 1))
 
-      m_objCipher.IV = GetLittleEndianBytesFromString(strPartOne)
+      m_objCipher.IV = Convert.FromBase64String(strPartOne)
 
       strCipherText = strPartTwo
 
@@ -170,7 +170,7 @@ Class clsEncryption
     'decrypt the text
     objCryptoTransform = m_objCipher.CreateDecryptor
     arrPlainText = TransformFinalBlock(objCryptoTransform, _
-       GetLittleEndianBytesFromString(strCipherText))
+       Convert.FromBase64String(strCipherText))
 
     Return GetStringFromLittleEndianBytes(arrPlainText)
 

@@ -29,10 +29,10 @@ Class clsR6Encryption
       arrKey = GetKey(strDEFAULTPASSPHRASE)
 
       m_objCipher = New RijndaelManaged
-      m_objCipher.Key = arrKey
-      m_objCipher.IV = arrIV
       m_objCipher.KeySize = cENCRYPTIONSTRENGTH
       m_objCipher.BlockSize = cENCRYPTIONBLOCKSIZE
+      m_objCipher.Key = arrKey
+      m_objCipher.IV = arrIV
     Else
       m_objCipher = New RijndaelManaged
     End If
@@ -47,6 +47,8 @@ Class clsR6Encryption
 
 
     m_objCipher = New RijndaelManaged
+    m_objCipher.KeySize = cENCRYPTIONSTRENGTH
+    m_objCipher.BlockSize = cENCRYPTIONBLOCKSIZE
     m_objCipher.Key = GetKey(strDEFAULTPASSPHRASE)
 
     If blnUseDefaultIV Then
@@ -55,8 +57,6 @@ Class clsR6Encryption
 
     m_objCipher.Mode = CipherMode.CBC
     m_objCipher.Padding = PaddingMode.Zeros
-    m_objCipher.KeySize = cENCRYPTIONSTRENGTH
-    m_objCipher.BlockSize = cENCRYPTIONBLOCKSIZE
 
 
   End Sub
@@ -64,9 +64,9 @@ Class clsR6Encryption
   Public Sub New(ByVal strKey As String)
 
     m_objCipher = New RijndaelManaged
-    m_objCipher.Key = GetKey(strKey)
     m_objCipher.KeySize = cENCRYPTIONSTRENGTH
     m_objCipher.BlockSize = cENCRYPTIONBLOCKSIZE
+    m_objCipher.Key = GetKey(strKey)
 
   End Sub
 
@@ -92,7 +92,7 @@ Class clsR6Encryption
 
     arrCipher = Me.Encrypt(GetBytes(strPlainText))
 
-    Return GetString(arrCipher)
+    Return Convert.ToBase64String(arrCipher)
   End Function
 
 
@@ -148,7 +148,7 @@ Class clsR6Encryption
     Dim arrBytes() As Byte
     Dim arrBytes2() As Byte
 
-    arrBytes2 = GetBytes(strCipherText)
+    arrBytes2 = Convert.FromBase64String(strCipherText)
     arrBytes = Me.Decrypt(arrBytes2)
 
     Return GetString(arrBytes)
@@ -212,13 +212,12 @@ Class clsR6Encryption
   Private Function GetKey(ByVal strPlainKey As String) As Byte()
     Dim arrBytes() As Byte
     Dim arrHashBytes() As Byte
-    Dim objSHA1 As SHA1
+    Dim objSHA256 As SHA256
 
     arrBytes = GetBytes(strPlainKey)
-    'SHA1 will just mess with the bytes in this array, which gives a 
-    'result array of 20 hashed bytes
-    objSHA1 = New SHA1Managed
-    arrHashBytes = objSHA1.ComputeHash(arrBytes)
+    'SHA256 gives a result array of 32 hashed bytes, the 256-bit key size
+    objSHA256 = New SHA256Managed
+    arrHashBytes = objSHA256.ComputeHash(arrBytes)
 
 
     Return arrHashBytes
