@@ -160,6 +160,7 @@ Public Class K1MessageBox
                                      objAlign, _
                                      objFont)
         eDialogResult = objMsgBox.ShowDialog
+        objMsgBox.Dispose()
         ' Result is still 0 when no button handler ran, for example when the dialog is closed by
         ' Escape or from the window. Both enums start at 1, so 0 means no choice was recorded, and
         ' the form's DialogResult is converted by its numeric value instead.
@@ -281,9 +282,8 @@ Public Class K1MessageBox
 
         objSize = Me.lblDetails.Size
         objProposedSize = New Size(objSize.Width - 20, 0)
-        ' With SingleLine set, the details are measured as one line, so lblDetails gets a single
-        ' line's height.
-        objFormatFlags = TextFormatFlags.WordBreak Or TextFormatFlags.SingleLine
+        ' Wrapped at the label's width, so lblDetails gets the height of all its lines.
+        objFormatFlags = TextFormatFlags.WordBreak
         objNewSize = TextRenderer.MeasureText(Me.lblDetails.Text, _
                                               Me.lblDetails.Font, _
                                               objProposedSize, _

@@ -307,7 +307,7 @@ Public Class K1TextBox
     ' Maximum is 0 after the Text setter finds no counted lines.
     If VScrollBar1.Maximum = 0 Then Exit Sub
     ' Get the current line number and set the scroll bar
-    Dim intCurrentLine As Integer = Me.txtValue.GetLineFromCharIndex(Me.txtValue.SelectionStart)
+    Dim intCurrentLine As Integer = Me.txtValue.CurrentLine + 1
     SetScrollBarPosition(intCurrentLine)
   End Sub
 
@@ -319,9 +319,10 @@ Public Class K1TextBox
     ' Make sure the scroll bar does not go out of bounds
     If intLine <= 0 Then
       ' ScrollBar.Value throws ArgumentOutOfRangeException outside Minimum to Maximum, hence the
-      ' clamp to 1 to Maximum.
+      ' clamp to 1 to Maximum (to 0 when the Text setter left the range 0 to 0).
       intLine = 1
-    ElseIf intLine > VScrollBar1.Maximum Then
+    End If
+    If intLine > VScrollBar1.Maximum Then
       intLine = VScrollBar1.Maximum
     End If
     Me.txtValue.Select(Me.txtValue.SelectionStart, Me.txtValue.SelectionLength)
@@ -331,9 +332,9 @@ Public Class K1TextBox
   End Sub
 
   Private Sub ScrollTextBox(ByVal intLine As Integer)
-    ' The bar holds the caret's line as GetLineFromCharIndex numbers it (kept within the bar's
-    ' range): the text scrolls by as many lines as the new line lies from it.
-    txtValue.ScrollVertically(intLine - Math.Min(txtValue.GetLineFromCharIndex(txtValue.SelectionStart), VScrollBar1.Maximum))
+    ' The bar holds the caret's line counted from 1 (kept within the bar's range): the text
+    ' scrolls by as many lines as the new line lies from it.
+    txtValue.ScrollVertically(intLine - Math.Min(txtValue.CurrentLine + 1, VScrollBar1.Maximum))
     VScrollBar1.Value = intLine
   End Sub
 

@@ -383,7 +383,9 @@ Public Class K1TitleBar
             If value IsNot Nothing Then
                 ' The image is turned into a bitmap and an icon so the form's own icon matches.
                 ' Setting Nothing clears only the picture and keeps the form icon.
-                Me.ParentForm.Icon = System.Drawing.Icon.FromHandle(New System.Drawing.Bitmap(value).GetHicon())
+                Using objBitmap As New System.Drawing.Bitmap(value)
+                    Me.ParentForm.Icon = System.Drawing.Icon.FromHandle(objBitmap.GetHicon())
+                End Using
             End If
         End Set
     End Property

@@ -35,6 +35,7 @@ Public Module modUI
     ' ShowDialog blocks until the box closes; the answer is the button the box recorded, or its
     ' DialogResult when it was closed without one.
     Dim eDialogResult As DialogResult = m_objMsgBox.ShowDialog
+    m_objMsgBox.Dispose()
     If m_objMsgBox.Result = 0 Then Return CType(eDialogResult, K1MessageBox.enumMsgResult)
     Return m_objMsgBox.Result
   End Function
@@ -48,6 +49,7 @@ Public Module modUI
     ' Unlike the other overload, this one sets the caption before showing.
     m_objMsgBox.Text = strTitle
     Dim eDialogResult As DialogResult = m_objMsgBox.ShowDialog
+    m_objMsgBox.Dispose()
     If m_objMsgBox.Result = 0 Then Return CType(eDialogResult, K1MessageBox.enumMsgResult)
     Return m_objMsgBox.Result
   End Function
@@ -72,15 +74,14 @@ Public Module modUI
   End Function
 
   ''' <summary>
-  ''' Changes only the alpha channel and keeps R, G and B. The clamped factor times 255 becomes the
-  ''' alpha: 0.5 gives 127.5, rounded to 128. Only factors from 0 to 1 give an alpha FromArgb
-  ''' accepts.
+  ''' Changes only the alpha channel and keeps R, G and B. The factor, clamped to 0 to 1, times 255
+  ''' becomes the alpha: 0.5 gives 127.5, rounded to 128.
   ''' </summary>
   Public Function ModifyBrightness(ByVal objColor As Color, ByVal dblBrightness As Double) As Color
 
         Dim clrLight As Color
 
-        Dim dblScalingFactor As Double = CheckBounds(dblBrightness)
+        Dim dblScalingFactor As Double = Math.Max(0, CheckBounds(dblBrightness))
 
         clrLight = objColor.FromArgb(dblScalingFactor * 255, objColor.R, objColor.G, objColor.B)
 

@@ -114,6 +114,15 @@ Public Class K1TextTests
     bar.Focus()
     Send(bar, &H201, 1) : Send(bar, &H202)
     Assert.Equal({21, 20}, {bar.Value, txt.CurrentLine})
+
+    ' emptied, the range is 0 to 0: the arrow leaves the bar at 0, and the bar follows the caret after
+    kb.Text = ""
+    Send(bar, &H201, 1) : Send(bar, &H202)
+    Assert.Equal(0, bar.Value)
+    kb.Text = Numbered(30)
+    txt.Select(txt.GetFirstCharIndexFromLine(20), 0)
+    Send(txt, &H101, Keys.Down)
+    Assert.Equal(21, bar.Value)
   End Sub
 
   <Fact>

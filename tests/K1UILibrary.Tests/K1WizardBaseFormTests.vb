@@ -257,6 +257,10 @@ Public Class K1WizardBaseFormTests
             Assert.Equal("Cancel,Previous Step,Commit", objWizard.Buttons())
             objWizard.Key(Keys.Back)
             Assert.Same(objB, objWizard.WaitFor(Of StepB)())
+            ' Backspace in the step's text box edits the text and stays on the step
+            objB.Box.Focus()
+            objWizard.Key(Keys.Back)
+            Assert.Same(objB, objWizard.Current)
             objWizard.Cmd(Keys.Alt Or Keys.Left)
             objWizard.WaitFor(Of StepA)()
             ' The first step has no Back: Alt+Left is taken and does nothing

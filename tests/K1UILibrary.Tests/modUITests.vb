@@ -23,6 +23,7 @@ Public Class modUITests
         Dim objColor As Color = modUI.ModifyBrightness(Color.FromArgb(10, 20, 30), 0.5)
         Assert.Equal(Color.FromArgb(128, 10, 20, 30), objColor)
         Assert.Equal(255, modUI.ModifyBrightness(Color.Red, 3).A)
+        Assert.Equal(0, modUI.ModifyBrightness(Color.Red, -0.5).A)
     End Sub
 
     <Fact>

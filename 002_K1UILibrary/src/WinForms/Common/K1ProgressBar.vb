@@ -405,7 +405,9 @@ Namespace WinForms.Common
 
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             'draw back ground color
-            e.Graphics.FillRectangle(New SolidBrush(BackColor), ClientRectangle)
+            Using objBrush As New SolidBrush(BackColor)
+                e.Graphics.FillRectangle(objBrush, ClientRectangle)
+            End Using
             ' Shapes are drawn only when ShapeWidth is not 0. INCREMENTAL takes the step-by-step path;
             ' any other type value, including the 0 left by the parameterless constructor, takes
             ' the progressive path.
@@ -473,6 +475,7 @@ Namespace WinForms.Common
             If blnIsGradient Then
                 'draw with brush
                 objGraphic.FillRectangle(gradBrush, objSpan)
+                gradBrush.Dispose()
             Else
                 Select Case m_eShapeToDraw
                     ' Value is not capped at ShapeCount, so shapes past the control's width are
@@ -500,7 +503,9 @@ Namespace WinForms.Common
 
                     Case enumElementStyle.SOLID
                         'one block over the places of the first Value shapes
-                        objGraphic.FillRectangle(New SolidBrush(objColor), objSpan)
+                        Using objBrush As New SolidBrush(objColor)
+                            objGraphic.FillRectangle(objBrush, objSpan)
+                        End Using
 
                     Case enumElementStyle.SLIDER
                         'only the shape at Value
@@ -563,28 +568,32 @@ Namespace WinForms.Common
         ''' draws nothing.
         ''' </summary>
         Private Sub DrawShape(ByVal objGraphics As Graphics, ByVal eShape As enumElementStyle, ByVal intPointX As Integer, ByVal intPointY As Integer, ByVal intSize As Integer, ByVal colour As Color)
-            Select Case eShape
-                Case enumElementStyle.SQUARE
+            Using objBrush As New SolidBrush(colour)
+                Select Case eShape
+                    Case enumElementStyle.SQUARE
 
-                    objGraphics.FillRectangle(New SolidBrush(colour), New Rectangle(intPointX, intPointY, intSize, intSize))
+                        objGraphics.FillRectangle(objBrush, New Rectangle(intPointX, intPointY, intSize, intSize))
 
-                Case enumElementStyle.CIRCLE
-                    objGraphics.FillEllipse(New SolidBrush(colour), New Rectangle(intPointX, intPointY, intSize, intSize))
-            End Select
+                    Case enumElementStyle.CIRCLE
+                        objGraphics.FillEllipse(objBrush, New Rectangle(intPointX, intPointY, intSize, intSize))
+                End Select
+            End Using
         End Sub
 
         ''' <summary>
         ''' Width and height overload: CIRCLE, and a rectangle for RECTANGLE, SLIDER and SOLID.
         ''' </summary>
         Private Sub DrawShape(ByVal objGraphics As Graphics, ByVal eShape As enumElementStyle, ByVal intPointX As Integer, ByVal intPointY As Integer, ByVal intWidth As Integer, ByVal intHeight As Integer, ByVal colour As Color)
-            Select Case eShape
-                Case enumElementStyle.RECTANGLE, enumElementStyle.SLIDER, enumElementStyle.SOLID
+            Using objBrush As New SolidBrush(colour)
+                Select Case eShape
+                    Case enumElementStyle.RECTANGLE, enumElementStyle.SLIDER, enumElementStyle.SOLID
 
-                    objGraphics.FillRectangle(New SolidBrush(colour), New Rectangle(intPointX, intPointY, intWidth, intHeight))
+                        objGraphics.FillRectangle(objBrush, New Rectangle(intPointX, intPointY, intWidth, intHeight))
 
-                Case enumElementStyle.CIRCLE
-                    objGraphics.FillEllipse(New SolidBrush(colour), New Rectangle(intPointX, intPointY, intWidth, intHeight))
-            End Select
+                    Case enumElementStyle.CIRCLE
+                        objGraphics.FillEllipse(objBrush, New Rectangle(intPointX, intPointY, intWidth, intHeight))
+                End Select
+            End Using
         End Sub
 
         Private Sub m_objTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles m_objTimer.Tick

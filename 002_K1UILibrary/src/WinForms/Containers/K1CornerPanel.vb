@@ -207,6 +207,7 @@ Namespace WinForms.Containers
                 .DrawPath(objBorderPen, m_objGraphicPath)
 
             End With
+            objBorderPen.Dispose()
 
         End Sub
 
@@ -266,7 +267,9 @@ Namespace WinForms.Containers
         ''' segments become short connecting lines.
         ''' </summary>
         Protected Overridable Sub InitializeGraphicPath()
-            ' Initialize the graphics path
+            ' Initialize the graphics path, releasing the last ones
+            If m_objGraphicPath IsNot Nothing Then m_objGraphicPath.Dispose()
+            If m_objRegionPath IsNot Nothing Then m_objRegionPath.Dispose()
             m_objGraphicPath = New System.Drawing.Drawing2D.GraphicsPath()
             m_objRegionPath = New System.Drawing.Drawing2D.GraphicsPath()
 
@@ -326,7 +329,8 @@ Namespace WinForms.Containers
         Protected Overridable Sub InitializeBrush()
             ' If necessary, overload this method to Initialize the brush in 
             ' a custom manner according to the type of Brush
-            ' For final controls create a new brush
+            ' For final controls create a new brush, releasing the last one
+            If m_objBrush IsNot Nothing Then m_objBrush.Dispose()
             m_objBrush = modUI.GetPaintBrush(Me.m_eBrushType, Me.DisplayRectangle, Me.ColourOne, Me.ColourTwo, Me.GradientDirection)
         End Sub
 

@@ -147,6 +147,7 @@ Namespace WinForms.Containers
                     lineGrBrush.InterpolationColors = blend
 
                     .FillRectangle(lineGrBrush, rect)
+                    lineGrBrush.Dispose()
                 End With
             Else
                 ' // If the brush colors are not specified, just paint transparent control

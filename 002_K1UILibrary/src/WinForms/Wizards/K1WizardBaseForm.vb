@@ -643,9 +643,14 @@ Public Class K1WizardBaseForm
 #Region " Keyboard Quick keys "
 
     Private Sub K1WizardBaseForm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        If e.KeyCode = Keys.Back OrElse (e.Alt AndAlso e.KeyCode = Keys.Left) Then
-            ' KeyPreview lets the form see keys first. The buttons' Visible and Enabled state
-            ' gates each shortcut, so ToggleStepEnabled also turns the shortcuts off.
+        ' KeyPreview lets the form see keys first: Backspace in a text box stays with the text box
+        Dim objFocused As Control = Me.ActiveControl
+        While TypeOf objFocused Is ContainerControl
+            objFocused = DirectCast(objFocused, ContainerControl).ActiveControl
+        End While
+        If (e.KeyCode = Keys.Back AndAlso Not TypeOf objFocused Is TextBoxBase) OrElse (e.Alt AndAlso e.KeyCode = Keys.Left) Then
+            ' The buttons' Visible and Enabled state gates each shortcut, so ToggleStepEnabled
+            ' also turns the shortcuts off.
             If Me.btnBack.Visible AndAlso Me.btnBack.Enabled Then Me.PerformClickPreviousButton()
         ElseIf (e.Alt AndAlso e.KeyCode = Keys.Right) Then
             If Me.btnNext.Visible AndAlso Me.btnNext.Enabled Then Me.PerformClickNextButton()
