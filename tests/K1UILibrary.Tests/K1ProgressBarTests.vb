@@ -60,6 +60,17 @@ Public Class K1ProgressBarTests
     End Sub
 
     <Fact>
+    Public Sub CirclesTakeTheForeColorAndRightToLeftFillsFromTheRight()
+        Using objBar As K1ProgressBar = NewBar(K1ProgressBar.enumProgressBarType.INCREMENTAL)
+            objBar.ShapeToDraw = K1ProgressBar.enumElementStyle.CIRCLE
+            objBar.Value = 1
+            Assert.Equal("100", Lit(objBar))
+            objBar.Motion = K1ProgressBar.enumDirectionType.RIGHT_TO_LEFT
+            Assert.Equal("001", Lit(objBar))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub StepAndIncrementStayWithinTheRange()
         Using objBar As New K1ProgressBar()
             objBar.Minimum = 2

@@ -115,6 +115,11 @@ Public Class K1TextTests
     Send(bar, &H201, 1) : Send(bar, &H202)
     Assert.Equal({21, 20}, {bar.Value, txt.CurrentLine})
 
+    ' a click in the text: the button's release moves the bar to the caret's line
+    txt.Select(txt.GetFirstCharIndexFromLine(10), 0)
+    Send(txt, &H202)
+    Assert.Equal(11, bar.Value)
+
     ' emptied, the range is 0 to 0: the arrow leaves the bar at 0, and the bar follows the caret after
     kb.Text = ""
     Send(bar, &H201, 1) : Send(bar, &H202)

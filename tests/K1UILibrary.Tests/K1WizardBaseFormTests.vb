@@ -227,6 +227,8 @@ Public Class K1WizardBaseFormTests
             Assert.Equal("Step A", objWizard.Controls.Find("lblDescription", True)(0).Text)
             Assert.Equal("Cancel,Next Step", objWizard.Buttons())
             Assert.False(objWizard.Btn("btnBookmark").Visible)
+            ' The step's panel lies below the header, not under it
+            Assert.True(objWizard.Controls.Find("panContent", True)(0).Top >= objWizard.Controls.Find("panHeader", True)(0).Bottom)
             ' No panel on the way clips the buttons away (a cut-corner Region).
             For Each objButton As Button In {objWizard.Btn("btnCancel"), objWizard.Btn("btnNext")}
                 Dim objParent As Control = objButton.Parent
