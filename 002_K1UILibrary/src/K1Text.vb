@@ -138,7 +138,7 @@ Public Class K1Text
             Case WM_PASTE
                 strText = Clipboard.GetText()
                 ' if there is data in the clipboard, let's capture the text
-                If strText IsNot Nothing AndAlso Clipboard.GetDataObject().GetDataPresent(DataFormats.Text) Then
+                If strText IsNot Nothing AndAlso Clipboard.ContainsText() Then
                     RaiseEvent TextPasted(strText)
                 End If
 

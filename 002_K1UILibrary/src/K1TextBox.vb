@@ -384,6 +384,8 @@ Public Class K1TextBox
   Private Sub txtValue_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtValue.TextChanged
     ' TextChanged is withheld while initializing.
     If m_blnInitializing = True Then Exit Sub
+    ' Typed or pasted text changes the lines the bar covers too
+    SetupScrollBar()
     RaiseEvent TextChanged(sender, e)
   End Sub
 

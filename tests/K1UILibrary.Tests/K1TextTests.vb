@@ -44,6 +44,9 @@ Public Class K1TextTests
     Key(txt, Keys.Control Or Keys.Z)
     Key(txt, Keys.Control Or Keys.A)
     Key(txt, Keys.Control Or Keys.C)
+    ' nothing to paste: no event
+    Clipboard.Clear()
+    Key(txt, Keys.Control Or Keys.V)
 
     Assert.Equal({"pasted new over old", "pasted new over old", "undone", "all"}, lstSeen)
   End Sub
@@ -94,9 +97,11 @@ Public Class K1TextTests
 
   <Fact>
   Public Sub K1TextBoxBarFollowsTheCaretTheWheelAndTheBar()
-    Dim kb As K1TextBox = Show(New K1TextBox With {.Multiline = True, .Size = New Size(200, 100), .Text = Numbered(30)})
+    Dim kb As K1TextBox = Show(New K1TextBox With {.Multiline = True, .Size = New Size(200, 100)})
     Dim txt As K1Text = kb.Controls.OfType(Of K1Text).Single()
     Dim bar As VScrollBar = kb.Controls.OfType(Of VScrollBar).Single()
+    ' the lines as typed or pasted into the box
+    txt.Text = Numbered(30)
     Assert.Equal(30, bar.Maximum)
     Assert.InRange(txt.LastVisibleLine - txt.FirstVisibleLine, 4, 7)
 

@@ -283,6 +283,8 @@ Public Class K1WizardBaseFormTests
             objWizard.PerformClickPreviousButton()
             objWizard.WaitFor(Of StepA)()
             objWizard.LoadFirstHubStep(New StepC, "Again")
+            ' a first step has no Back, whatever it asks for
+            Assert.False(objWizard.Btn("btnBack").Visible)
             Assert.Equal({"StepA first", "next StepB", "StepB next", "previous StepA", "StepA previous", "first", "StepC first"}, objWizard.Log)
         End Using
     End Sub
@@ -371,6 +373,17 @@ Public Class K1WizardBaseFormTests
             objWizard.PerformClickCommitButton()
             Pump(Function() objWizard.Current Is Nothing AndAlso objWizard.Enabled)
             Assert.Equal(DialogResult.None, objWizard.DialogResult)
+            ' a second save that fails is told as well
+            objC.Fail = True
+            strError = Nothing
+            Using objTimer As Timer = OnBox(Sub(objBox)
+                                                strError = "told"
+                                                objBox.Close()
+                                            End Sub)
+                objWizard.PerformClickCommitButton()
+                Pump(Function() strError IsNot Nothing AndAlso objWizard.Enabled)
+            End Using
+            objC.Fail = False
             objC.ExitAfter = True
             objWizard.PerformClickCommitButton()
             Pump(Function() objWizard.DialogResult = DialogResult.OK)

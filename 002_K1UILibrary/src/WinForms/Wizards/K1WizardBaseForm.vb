@@ -309,8 +309,8 @@ Public Class K1WizardBaseForm
             Me.ContextMenuStrip1.Tag = objCurrentStep.Bookmark
         End If
 
-        ' Set the visibility of the Cancel Back button
-        Me.btnBack.Visible = objCurrentStep.UseBackButton
+        ' Set the visibility of the Cancel Back button; the first step has none before it
+        Me.btnBack.Visible = objCurrentStep.UseBackButton AndAlso Me.m_intCurrentStep > 0
 
         ' The buttons the step asks for, with its captions (Next and Commit share one place)
         Me.btnBack.Text = objCurrentStep.BackText
@@ -577,7 +577,7 @@ Public Class K1WizardBaseForm
         Else
             ' Something went bad during the commital!
             Me.panStep.Controls.Remove(objWaitStep)
-            Me.panStep.Controls(0).Enabled = True
+            Me.CurrentStep.Enabled = True
         End If
         Me.UnloadWaitStep(objWaitStep)
 
