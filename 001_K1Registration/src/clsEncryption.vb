@@ -149,17 +149,17 @@ Class clsEncryption
 
     Dim arrPlainText As Byte()
     Dim objCryptoTransform As ICryptoTransform
-    Dim interSplitResult As Integer
+    Dim intSplitResult As Integer
     Dim strPartOne, strPartTwo As String
 
     'if the IV is being prepended, get it from the string without decrypting
     If (m_blnUseDefaultIV = False) Then
       'split the string at EOT
-      interSplitResult = strCipherText.IndexOf(ChrW(&H4))
+      intSplitResult = strCipherText.IndexOf(ChrW(&H4))
       'split the text
-      strPartOne = strCipherText.Substring(0, interSplitResult)
-      strPartTwo = strCipherText.Substring(interSplitResult + 1, _
-       strCipherText.Length - (interSplitResult + 1))
+      strPartOne = strCipherText.Substring(0, intSplitResult)
+      strPartTwo = strCipherText.Substring(intSplitResult + 1, _
+       strCipherText.Length - (intSplitResult + 1))
 
       m_objCipher.IV = Convert.FromBase64String(strPartOne)
 
@@ -280,14 +280,14 @@ Class clsEncryption
     'convert the input byte array to a hexadecimal string
 
     Dim strHex As String
-    Dim op, opLen As Integer
+    Dim intIndex, intLast As Integer
 
     With New System.Text.StringBuilder
       strHex = "0123456789ABCDEF"
-      opLen = arrBytes.Length - 1
-      For op = 0 To opLen
-        .Append(CChar(strHex.Substring(arrBytes(op) >> 4, 1)))
-        .Append(CChar(strHex.Substring(arrBytes(op) And 15, 1)))
+      intLast = arrBytes.Length - 1
+      For intIndex = 0 To intLast
+        .Append(CChar(strHex.Substring(arrBytes(intIndex) >> 4, 1)))
+        .Append(CChar(strHex.Substring(arrBytes(intIndex) And 15, 1)))
       Next
       Return .ToString
     End With

@@ -70,13 +70,13 @@ Public Class clsNewEncryption
 #Region " Decrypt "
   Public Function Decrypt(ByVal strCipherText As String) As String
     Dim arrPlainText As Byte()
-    Dim interSplitResult As Integer
+    Dim intSplitResult As Integer
     Dim strPartOne, strPartTwo As String
 
-    interSplitResult = strCipherText.IndexOf(ChrW(&H4))
-    strPartOne = strCipherText.Substring(0, interSplitResult)
-    strPartTwo = strCipherText.Substring(interSplitResult + 1, _
-    strCipherText.Length - (interSplitResult + 1))
+    intSplitResult = strCipherText.IndexOf(ChrW(&H4))
+    strPartOne = strCipherText.Substring(0, intSplitResult)
+    strPartTwo = strCipherText.Substring(intSplitResult + 1, _
+    strCipherText.Length - (intSplitResult + 1))
     m_objCipher.IV = Convert.FromBase64String(strPartOne)
     strCipherText = strPartTwo
 
@@ -135,8 +135,8 @@ Public Class clsNewEncryption
     Return objCryptoTransform.TransformFinalBlock(arrText, 0, arrText.Length)
   End Function
 
-  Private Shared Function ToHex(ByVal ba As Byte()) As String
-    Return BitConverter.ToString(ba)
+  Private Shared Function ToHex(ByVal arrBytes As Byte()) As String
+    Return BitConverter.ToString(arrBytes)
   End Function
 
 #End Region
