@@ -441,7 +441,7 @@ Private m_blnIsSubscription As Boolean
 
       Try
         ' Extract the path from the full filename.
-        strExtractPath = strFilePath.Substring(0, CInt(strFilePath.LastIndexOfAny({"\"c, "/"c})))
+        strExtractPath = strFilePath.Substring(0, strFilePath.LastIndexOfAny({"\"c, "/"c}))
 
         objInstallFile = New clsInstallFile(strExtractPath)
 

@@ -121,16 +121,16 @@ Class clsR6Encryption
 
     '==============================================================
     Dim objOutputStream As MemoryStream
-    Dim arrCipher() As Byte
+    Dim arrPlainText() As Byte
     Dim objCryptoStream As CryptoStream
     Dim objEncryptor As ICryptoTransform
 
     objOutputStream = New MemoryStream
     objEncryptor = m_objCipher.CreateEncryptor()
 
-    arrCipher = CType(objInputStream.ToArray, Byte())
+    arrPlainText = objInputStream.ToArray
     objCryptoStream = New CryptoStream(objOutputStream, objEncryptor, CryptoStreamMode.Write)
-    objCryptoStream.Write(arrCipher, 0, arrCipher.Length)
+    objCryptoStream.Write(arrPlainText, 0, arrPlainText.Length)
     objCryptoStream.FlushFinalBlock()
     Return objOutputStream
 
@@ -146,10 +146,10 @@ Class clsR6Encryption
 
     '==============================================================
     Dim arrBytes() As Byte
-    Dim arrBytes2() As Byte
+    Dim arrCipher() As Byte
 
-    arrBytes2 = Convert.FromBase64String(strCipherText)
-    arrBytes = Me.Decrypt(arrBytes2)
+    arrCipher = Convert.FromBase64String(strCipherText)
+    arrBytes = Me.Decrypt(arrCipher)
 
     Return GetString(arrBytes)
 
@@ -192,7 +192,7 @@ Class clsR6Encryption
     objOutputStream = New MemoryStream
     objDecryptor = m_objCipher.CreateDecryptor()
 
-    arrCipherText = CType(objInputStream.ToArray, Byte())
+    arrCipherText = objInputStream.ToArray
     objCryptoStream = New CryptoStream(objOutputStream, objDecryptor, CryptoStreamMode.Write)
     objCryptoStream.Write(arrCipherText, 0, arrCipherText.Length)
     objCryptoStream.Clear()

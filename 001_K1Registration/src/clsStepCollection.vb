@@ -26,19 +26,19 @@ ByVal value As Object)
     MyBase.OnValidate(value)
   End Sub
   Public Function Add(ByVal value As clsStep) As Integer
-    Return Me.List.Add(CType(value, clsStep))
+    Return Me.List.Add(value)
   End Function
   Public Sub Insert(ByVal index As Integer, ByVal value As clsStep)
-    Me.List.Insert(index, CType(value, clsStep))
+    Me.List.Insert(index, value)
   End Sub
   Public Function IndexOf(ByVal value As clsStep) As Integer
-    Return Me.List.IndexOf(CType(value, clsStep))
+    Return Me.List.IndexOf(value)
   End Function
   Public Function Contains(ByVal value As clsStep) As Boolean
-    Return Me.List.Contains(CType(value, clsStep))
+    Return Me.List.Contains(value)
   End Function
   Public Sub Remove(ByVal value As clsStep)
-    Me.List.Remove(CType(value, clsStep))
+    Me.List.Remove(value)
   End Sub
   Public Sub CopyTo(ByVal array() As clsStep, ByVal index As Integer)
     Me.List.CopyTo(array, index)
