@@ -1,8 +1,5 @@
-Imports K1Library.SecurityLibrary
 Imports K1UILibrary
 Imports K1Library
-Imports K1Registration.clsAdminControl
-Imports K1Registration.clsComponentCopy
 Imports System.Reflection
 
 
