@@ -28,7 +28,7 @@ Public Class K1Text
     Private Const EM_CHARFROMPOS As Integer = &HD7
     Private Const EM_GETRECT As Integer = &HB2
     Private Const EM_SETRECT As Integer = &HB3
-    Private Const EM_KEYDOWN As Integer = &H100
+    Private Const WM_KEYDOWN As Integer = &H100
     Private Const WM_PASTE As Integer = &H302
     Private Const WM_UNDO As Integer = &H304
     Private Const WM_VSCROLL As Integer = &H115
@@ -44,7 +44,7 @@ Public Class K1Text
 
     ' private data
     Private m_blnVScroll As Boolean
-    Private Const EM_KEYUP As Integer = &H101
+    Private Const WM_KEYUP As Integer = &H101
 
     '''     Create the control, setting the default control style values
     Public Sub New()
@@ -62,7 +62,7 @@ Public Class K1Text
         Get
             ' Reading Handle creates the window if it does not exist yet. An empty control
             ' still reports one line.
-            Return CInt(W32.SendMessage(Handle, EM_GETLINECOUNT, 0&, 0&))
+            Return W32.SendMessage(Handle, EM_GETLINECOUNT, 0&, 0&)
         End Get
     End Property
 
@@ -70,7 +70,7 @@ Public Class K1Text
     Public ReadOnly Property FirstVisibleLine() As Integer
         Get
             ' Zero-based index of the top visible line.
-            Return CInt(W32.SendMessage(Handle, EM_GETFIRSTVISIBLELINE, 0&, 0&))
+            Return W32.SendMessage(Handle, EM_GETFIRSTVISIBLELINE, 0&, 0&)
         End Get
     End Property
 
@@ -78,7 +78,7 @@ Public Class K1Text
     Public ReadOnly Property LastVisibleLine() As Integer
 
         Get
-            Dim intResult As Integer() = {0, 0}
+            Dim intPoint As Integer() = {0, 0}
             Dim intFirstLine As Integer
             Dim intLastChar As Integer
 
@@ -86,17 +86,17 @@ Public Class K1Text
             intFirstLine = FirstVisibleLine
 
             ' get the character at the bottom left of the client area
-            intResult(1) = ClientSize.Height - 1
-            intLastChar = W32.SendMessage(Handle, EM_CHARFROMPOS, 0, intResult)
+            intPoint(1) = ClientSize.Height - 1
+            intLastChar = W32.SendMessage(Handle, EM_CHARFROMPOS, 0, intPoint)
 
-            Return CInt(W32.SendMessage(Handle, EM_LINEFROMCHAR, intLastChar, 0&))
+            Return W32.SendMessage(Handle, EM_LINEFROMCHAR, intLastChar, 0&)
         End Get
     End Property
 
     ''' Get the index of the line that holds the caret
     Public ReadOnly Property CurrentLine() As Integer
         Get
-            Return CInt(W32.SendMessage(Handle, EM_LINEFROMCHAR, -1&, 0&))
+            Return W32.SendMessage(Handle, EM_LINEFROMCHAR, -1&, 0&)
 
         End Get
     End Property
@@ -157,7 +157,7 @@ Public Class K1Text
         End Select
         ' Every message, including those matched above, still reaches the base TextBox.
         MyBase.WndProc(m)
-        If m.Msg = EM_KEYUP OrElse m.Msg = WM_MOUSEWHEEL Then RaiseEvent CaretPositionChanged()
+        If m.Msg = WM_KEYUP OrElse m.Msg = WM_MOUSEWHEEL Then RaiseEvent CaretPositionChanged()
     End Sub
 
 End Class

@@ -40,12 +40,11 @@ Public Class PostAmbleTextBox
   Protected Overrides Function ProcessDialogKey(ByVal keyData As System.Windows.Forms.Keys) As Boolean
     ' Caputure events/keydowns
     ' capture the tab key to use for next and previous field 
-    Dim m_keyData As Windows.Forms.Keys = keyData
 
     ' AcceptsTab wins and inserts a tab. Otherwise a pending postamble paste raises the event once
     ' and the key goes on to base processing. Otherwise the text is cleared, and TabOnPostAmble
     ' decides whether the key counts as handled.
-    If m_keyData = Windows.Forms.Keys.Tab Then
+    If keyData = Windows.Forms.Keys.Tab Then
       If (MyBase.AcceptsTab = True) Then
         ' used to enable tab in the text box
         txtValue.SelectedText = ControlChars.Tab
