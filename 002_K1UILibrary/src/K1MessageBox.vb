@@ -61,7 +61,7 @@ Public Class K1MessageBox
                    ByVal objFont As Font)
         InitializeComponent()
 
-        Dim lngHeight As Integer
+        Dim intHeight As Integer
 
         ' Set the message details
         m_eType = eType
@@ -97,11 +97,11 @@ Public Class K1MessageBox
             Me.AdjustLabelSize()
             ' With details, each label counts twice, plus buttons, the caption panel and a spacer.
             ' Example: (26 + 26) * 2 + 32 + 23 + 5 = 164.
-            lngHeight = ((Me.lblMessage.Height + Me.lblDetails.Height) * 2) + Me.panButtons.Height + Me.panDetails.Height + cSPACERHEIGHT '2 x char + button
+            intHeight = ((Me.lblMessage.Height + Me.lblDetails.Height) * 2) + Me.panButtons.Height + Me.panDetails.Height + cSPACERHEIGHT '2 x char + button
         Else
             ' Without details the message is allowed five times its height plus the button strip.
             ' Example: 26 * 5 + 32 = 162.
-            lngHeight = Me.lblMessage.Height * 5 + Me.panButtons.Height '5 x char + button
+            intHeight = Me.lblMessage.Height * 5 + Me.panButtons.Height '5 x char + button
             ' The message takes all of that height, not just its designer height of one line.
             Me.lblMessage.Dock = DockStyle.Fill
         End If
@@ -116,8 +116,8 @@ Public Class K1MessageBox
         End If
 
         ' Height is capped at 200. Taller text is clipped rather than growing the dialog.
-        If lngHeight < 200 Then
-            Me.SetHeight(lngHeight)
+        If intHeight < 200 Then
+            Me.SetHeight(intHeight)
         Else
             Me.SetHeight(200)
         End If

@@ -110,7 +110,7 @@ Public Class K1TitleBar
                 Case FormWindowState.Maximized
                     ' With maximize off, the restore button's visibility is left as it was.
                     If m_blnUseMaximize Then
-                        'Close and Minimize are shown'
+                        'Show restore in place of maximize'
                         Me.btnMaximize.Visible = False
                         Me.btnNormalize.Visible = True
                     Else
@@ -126,7 +126,7 @@ Public Class K1TitleBar
                     lblTitle.Enabled = False
                 Case FormWindowState.Normal
                     If m_blnUseMaximize Then
-                        'Enable maximize and restore'
+                        'Show maximize in place of restore'
                         Me.btnMaximize.Visible = True
                         Me.btnNormalize.Visible = False
                     Else
@@ -171,7 +171,7 @@ Public Class K1TitleBar
     Private Sub TitleBar_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp, lblTitle.MouseUp, panIcon.MouseUp, FlowLayoutPanel1.MouseUp
         m_blnMoving = False
     End Sub
-    Private Sub lblTitle_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
+    Private Sub TitleBar_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.DoubleClick
         ' Also the bar's own double-click, which Mono hands it while the title is disabled (maximized).
         ' This only toggles between Normal and Maximized, and only while maximize is in use. A
         ' minimized form is left alone.
@@ -216,7 +216,7 @@ Public Class K1TitleBar
     End Sub
 
     ''' <summary>
-    ''' This is the same toggle as lblTitle_DoubleClick, driven by the non-client double-click from
+    ''' This is the same toggle as TitleBar_DoubleClick, driven by the non-client double-click from
     ''' clsTitleLabel.
     ''' </summary>
     Private Sub lblTitle_SuperDoubleClick() Handles lblTitle.SuperDoubleClick
@@ -244,16 +244,16 @@ Public Class K1TitleBar
     ''' </summary>
     Public Sub InvokePerformClick(ByVal objButton As System.Windows.Forms.Button)
         Dim objParentForm As Form = Me.ParentForm
-        objParentForm.BeginInvoke(New delCrossThreadCall(AddressOf NmPerformClick), New Object() {objButton})
+        objParentForm.BeginInvoke(New delCrossThreadCall(AddressOf CrossThreadPerformClick), New Object() {objButton})
     End Sub
     Public Sub InvokePerformClick(ByVal objButton As K1ImageButton)
         Dim objParentForm As Form = Me.ParentForm
-        objParentForm.BeginInvoke(New delCrossThreadCall(AddressOf NmPerformClick), New Object() {objButton})
+        objParentForm.BeginInvoke(New delCrossThreadCall(AddressOf CrossThreadPerformClick), New Object() {objButton})
     End Sub
     ''' <summary>
     ''' Runs on the form's thread for InvokePerformClick.
     ''' </summary>
-    Private Sub NmPerformClick(ByVal objButton As Object)
+    Private Sub CrossThreadPerformClick(ByVal objButton As Object)
         If TypeOf objButton Is K1ImageButton Then
             DirectCast(objButton, K1ImageButton).PerformClick()
         Else

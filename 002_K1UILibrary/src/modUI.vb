@@ -31,13 +31,13 @@ Public Module modUI
     ' function which prints log to log file if need be. Return custom results
     ' Use of default constructor will generate a compile error if overload incorrect object.
 
-    Dim m_objMsgBox As New K1MessageBox(strMessage, eType, strLogFile, objAlign, strDetails)
+    Dim objMsgBox As New K1MessageBox(strMessage, eType, strLogFile, objAlign, strDetails)
     ' ShowDialog blocks until the box closes; the answer is the button the box recorded, or its
     ' DialogResult when it was closed without one.
-    Dim eDialogResult As DialogResult = m_objMsgBox.ShowDialog
-    m_objMsgBox.Dispose()
-    If m_objMsgBox.Result = 0 Then Return CType(eDialogResult, K1MessageBox.enumMsgResult)
-    Return m_objMsgBox.Result
+    Dim eDialogResult As DialogResult = objMsgBox.ShowDialog
+    objMsgBox.Dispose()
+    If objMsgBox.Result = 0 Then Return CType(eDialogResult, K1MessageBox.enumMsgResult)
+    Return objMsgBox.Result
   End Function
 
   Public Function K1MsgBox(ByVal strMessage As String, ByVal eType As K1MessageBox.enumMsgType, ByVal strTitle As String, ByVal strLogFile As String, ByVal objAlign As System.Drawing.ContentAlignment, Optional ByVal strDetails As String = Nothing) As K1MessageBox.enumMsgResult
@@ -45,13 +45,13 @@ Public Module modUI
     ' function which prints log to log file if need be. Return custom results
     ' Use of default constructor will generate a compile error if overload incorrect object.
 
-    Dim m_objMsgBox As New K1MessageBox(strMessage, eType, strLogFile, objAlign, strDetails)
+    Dim objMsgBox As New K1MessageBox(strMessage, eType, strLogFile, objAlign, strDetails)
     ' Unlike the other overload, this one sets the caption before showing.
-    m_objMsgBox.Text = strTitle
-    Dim eDialogResult As DialogResult = m_objMsgBox.ShowDialog
-    m_objMsgBox.Dispose()
-    If m_objMsgBox.Result = 0 Then Return CType(eDialogResult, K1MessageBox.enumMsgResult)
-    Return m_objMsgBox.Result
+    objMsgBox.Text = strTitle
+    Dim eDialogResult As DialogResult = objMsgBox.ShowDialog
+    objMsgBox.Dispose()
+    If objMsgBox.Result = 0 Then Return CType(eDialogResult, K1MessageBox.enumMsgResult)
+    Return objMsgBox.Result
   End Function
 
   ''' <summary>
