@@ -89,11 +89,11 @@ Namespace WinForms.Containers
         <Description("The brush used in painting the caption")> _
         Public Property BrushType() As modUI.BrushType
             Get
-                ' Return the current brush colours
+                ' Return the current brush type
                 Return m_eBrushType
             End Get
             Set(ByVal value As modUI.BrushType)
-                ' Assign the new colours
+                ' Assign the new brush type
                 If Not m_eBrushType = value Then
                     ' Store the new value
                     m_eBrushType = value
@@ -181,7 +181,7 @@ Namespace WinForms.Containers
         Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
 
             Dim objBorderPen As System.Drawing.Pen  ' Corner segment border Pen
-            Dim objFilterRectangle As Rectangle     ' Smart rectangle for the gradient brush
+            Dim objFillRectangle As Rectangle     ' Smart rectangle for the gradient brush
 
             ' // Pass the event to the base control
 
@@ -191,18 +191,18 @@ Namespace WinForms.Containers
             objBorderPen = New System.Drawing.Pen(BorderColour, 2)
 
             With Me.ClientRectangle
-                objFilterRectangle = New Rectangle(.X, .Y, _
+                objFillRectangle = New Rectangle(.X, .Y, _
                                         (.Width - (.X - 1)), .Height - (.Y - 1))
 
             End With
 
             With e.Graphics
-                ' // Dump the current buffer into the graphics region
+                ' // Fill the client area with the brush
 
                 .RenderingOrigin = New Point(0, 0)
-                .FillRectangle(m_objBrush, objFilterRectangle)
+                .FillRectangle(m_objBrush, objFillRectangle)
 
-                ' // Draw the borders around each character segment
+                ' // Draw the border along the cut corners
 
                 .DrawPath(objBorderPen, m_objGraphicPath)
 

@@ -14,7 +14,7 @@ Namespace WinForms.Utility
         End Function
 
         ''' <summary>
-        ''' Called by forms when they load. No behaviour of it is known, so it leaves the form as it is.
+        ''' Called by forms when they load; it leaves the form as it is.
         ''' </summary>
         Public Shared Sub FixFormHistroy(ByVal objForm As Form)
         End Sub
