@@ -95,10 +95,7 @@ Namespace WinForms.DelayedEvents
         Protected Overridable Function GetArguements() As Object()
             ' // Return the arguments if any that would be passed to the event handler
 
-            Dim objAguements As Object() _
-                = {m_objSender, m_objEventArgs}
-
-            Return objAguements
+            Return {m_objSender, m_objEventArgs}
         End Function
 
 #End Region

@@ -7,7 +7,7 @@ Namespace WinForms.Forms
 ''' </summary>
 Public Class K1BaseForm
 
-    'window messages 
+    'hit-test codes answered to WM_NCHITTEST
     Private Const HTLEFT As Integer = 10
     ''' <summary>
     ''' Hit-test codes returned for WM_NCHITTEST tell Windows which edge or corner is under the
@@ -253,15 +253,15 @@ Public Class K1BaseForm
         ColorBlock(e, Me.ClientRectangle, m_objColorOne, m_objColorTwo, m_objBorderColor, Me.Padding.All < 2)
     End Sub
 
-    Private Sub ColorBlock(ByVal e As PaintEventArgs, ByVal intRect As Rectangle, ByVal objColor1 As Color, ByVal objColor2 As Color, ByVal objBorderColor As Color, ByVal blnThin As Boolean)
+    Private Sub ColorBlock(ByVal e As PaintEventArgs, ByVal objRect As Rectangle, ByVal objColor1 As Color, ByVal objColor2 As Color, ByVal objBorderColor As Color, ByVal blnThin As Boolean)
         If Not objColor1.IsEmpty Then
-            Using objBrush As Brush = GetPaintBrush(m_eBrushType, intRect, objColor1, objColor2, m_eGradientDirection)
-                e.Graphics.FillRectangle(objBrush, intRect)
+            Using objBrush As Brush = GetPaintBrush(m_eBrushType, objRect, objColor1, objColor2, m_eGradientDirection)
+                e.Graphics.FillRectangle(objBrush, objRect)
             End Using
         End If
         If objBorderColor <> Color.Transparent AndAlso Not objBorderColor.IsEmpty Then
             Using objPen As New Pen(objBorderColor, If(blnThin, 1, 2))
-                e.Graphics.DrawRectangle(objPen, intRect.X, intRect.Y, intRect.Width - 1, intRect.Height - 1)
+                e.Graphics.DrawRectangle(objPen, objRect.X, objRect.Y, objRect.Width - 1, objRect.Height - 1)
             End Using
         End If
     End Sub
@@ -345,7 +345,7 @@ Public Class K1BaseForm
     ''' The title bar docks first (so it stays above the derived form's docked panels) and takes
     ''' the form's title, icon and boxes.
     ''' </summary>
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub K1BaseForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.K1TitleBar1.SendToBack()
         Me.K1TitleBar1.TitleText = Me.Text
         If Me.ShowIcon AndAlso Me.Icon IsNot Nothing Then

@@ -97,9 +97,9 @@ Public Class K1ConnectionManagerList
     ''' <summary>
     ''' The Object parameter matches the ParameterizedThreadStart and WaitCallback signatures.
     ''' </summary>
-    Private Sub QueryServer(ByVal strServerName As Object)
+    Private Sub QueryServer(ByVal objServerName As Object)
         Try
-            If ConnectionManagerProbe.IsRunning(CStr(strServerName)) Then Me.BeginInvoke(New Action(Of String)(AddressOf AddServer), strServerName)
+            If ConnectionManagerProbe.IsRunning(CStr(objServerName)) Then Me.BeginInvoke(New Action(Of String)(AddressOf AddServer), objServerName)
             ' The last answer hides the info panel, after the servers posted before it are added.
             If Interlocked.Decrement(m_intThreadCount) = 0 Then Me.BeginInvoke(New MethodInvoker(AddressOf HideInfoLabel))
         Catch objError As InvalidOperationException

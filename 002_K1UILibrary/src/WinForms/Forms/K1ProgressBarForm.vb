@@ -156,7 +156,7 @@ Public Class K1ProgressBarForm
 
     ' ---------------------------------------------------------------------------------------
     ' Name:     ResetValue()
-    ' Purpose:  Resets Step Value
+    ' Purpose:  Resets the value to 0
     ' In:       Nothing
     ' Out:      Nothing
     ' ---------------------------------------------------------------------------------------

@@ -79,10 +79,10 @@ Public Class K1SQLServerList
 
         Dim dsTempTable As System.Data.DataTable = Nothing
         Try
-            Dim arrSQLServerEnv As System.Data.Sql.SqlDataSourceEnumerator = System.Data.Sql.SqlDataSourceEnumerator.Instance
+            Dim objEnumerator As System.Data.Sql.SqlDataSourceEnumerator = System.Data.Sql.SqlDataSourceEnumerator.Instance
             ' Blocks while the network is queried. The set of instances that reply can differ from one
             ' call to the next.
-            dsTempTable = arrSQLServerEnv.GetDataSources
+            dsTempTable = objEnumerator.GetDataSources
         Catch ex As NotImplementedException
             ' Mono has no enumerator: no server answers, so the list stays empty.
         End Try

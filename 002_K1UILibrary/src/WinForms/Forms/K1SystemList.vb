@@ -155,7 +155,7 @@ Public Class K1SystemList
                     ' i holds system i.
                     Me.DataGridView1.Rows.Add(arrSystems.Length)
                     For intIndex = 0 To arrSystems.Length - 1
-                        Me.DataGridView1.Rows(intIndex).Cells(0).Value = CType(arrSystems(intIndex), String)
+                        Me.DataGridView1.Rows(intIndex).Cells(0).Value = arrSystems(intIndex)
                     Next intIndex
 
             End Select
