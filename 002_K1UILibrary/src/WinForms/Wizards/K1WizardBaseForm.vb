@@ -24,7 +24,7 @@ Public Class K1WizardBaseForm
 
 #Region " Private Delegates "
 
-    Private Delegate Sub SetTitleTextHandler([strText] As String)
+    Private Delegate Sub SetTitleTextHandler(strText As String)
     Private Delegate Sub ShowLoginChangedEventHandler()
 
 #End Region
@@ -44,7 +44,7 @@ Public Class K1WizardBaseForm
 #Region " Friend Delegates "
 
     Protected Delegate Sub StepHandler(ByVal objControl As Control)
-    Protected Delegate Sub SetupFormHandler([objCurrentStep] As WizardStepBase)
+    Protected Delegate Sub SetupFormHandler(objCurrentStep As WizardStepBase)
 
 #End Region
 
@@ -244,7 +244,7 @@ Public Class K1WizardBaseForm
 
         ' This function runs the background workers that perform the data entry commit
 
-        ' First remove the WizardStep object
+        ' First disable the current step
         Dim objWizardStep As WizardStepBase = Me.CurrentStep
         objWizardStep.Enabled = False
 
@@ -295,7 +295,7 @@ Public Class K1WizardBaseForm
 
     Protected Sub SetupForm(ByVal objCurrentStep As WizardStepBase)
 
-        ' Set the step title
+        ' Set the step image and description
         Me.pbImage.Image = objCurrentStep.Image
         Me.pbImage.Visible = objCurrentStep.Image IsNot Nothing
         Me.lblDescription.Text = objCurrentStep.Description
@@ -309,7 +309,7 @@ Public Class K1WizardBaseForm
             Me.ContextMenuStrip1.Tag = objCurrentStep.Bookmark
         End If
 
-        ' Set the visibility of the Cancel Back button; the first step has none before it
+        ' Set the visibility of the Back button; the first step has none before it
         Me.btnBack.Visible = objCurrentStep.UseBackButton AndAlso Me.m_intCurrentStep > 0
 
         ' The buttons the step asks for, with its captions (Next and Commit share one place)
@@ -428,13 +428,13 @@ Public Class K1WizardBaseForm
     Private Sub RevertToBookmark()
 
         ' Determine the step that we need to revert to
-        Dim intStepToLoad As Integer = CInt(TryCast(Me.ContextMenuStrip1.Tag, WizardBookmark).StepIndex)
+        Dim intStepToLoad As Integer = TryCast(Me.ContextMenuStrip1.Tag, WizardBookmark).StepIndex
 
         ' Clear out any cached steps that come beyond the step we are reverting to
         Me.ClearCacheFrom(intStepToLoad)
 
         ' Set the current step index just after it, as ChangeStep(False) goes one step back
-        Me.m_intCurrentStep = Me.m_colLoadedSteps.IndexOf(Me.m_colLoadedSteps.Where(Function(i) i.Bookmark IsNot Nothing AndAlso CInt(i.Bookmark.StepIndex) = intStepToLoad).First) + 1
+        Me.m_intCurrentStep = Me.m_colLoadedSteps.IndexOf(Me.m_colLoadedSteps.Where(Function(objStep) objStep.Bookmark IsNot Nothing AndAlso objStep.Bookmark.StepIndex = intStepToLoad).First) + 1
 
         ' Load the old step into the view
         Me.ChangeStep(False)
@@ -520,7 +520,7 @@ Public Class K1WizardBaseForm
 
     End Sub
 
-    Private Sub bwLoadNextStep_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwLoadNextStep.RunWorkerCompleted, bwLoadPreviousStep.RunWorkerCompleted
+    Private Sub bwLoadStep_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwLoadNextStep.RunWorkerCompleted, bwLoadPreviousStep.RunWorkerCompleted
 
         ' Set (async) the reconnection of the WizardStep control etc.
         Me.LoadStep(TryCast(Me.panStep.Controls.Item(0), WizardStepBase), Me.m_colLoadedSteps(Me.m_intCurrentStep))
@@ -560,7 +560,7 @@ Public Class K1WizardBaseForm
     Private Sub bwCommitStep_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwCommitStep.DoWork
 
         ' Extract the object to be commited
-        Dim objCommitJob As WizardStepBase = CTypeDynamic(Of WizardStepBase)(e.Argument)
+        Dim objCommitJob As WizardStepBase = DirectCast(e.Argument, WizardStepBase)
 
         ' Commit the data via the users function
         objCommitJob.PerformCommit()
@@ -572,7 +572,7 @@ Public Class K1WizardBaseForm
         ' panel is left empty, with no step shown.
         Dim objWaitStep As WizardWaitStep = CType(Me.panStep.Controls(0), WizardWaitStep)
         If e.Error Is Nothing Then
-            ' Show the task complete image
+            ' Leave the panel empty
             Me.panStep.Controls.Clear()
         Else
             ' Something went bad during the commital!

@@ -103,7 +103,7 @@ Namespace WinForms.Wizards.CommonSteps
         ''' This field is Shared: one value serves every step in the process. Any step that assigns
         ''' it changes MainDescription for all the others.
         ''' </summary>
-        Protected Shared m_strMainDescription As String                                     ' id should be unique to this object
+        Protected Shared m_strMainDescription As String
 
         ''' <summary>
         ''' The event is created unsignalled, so a WaitOne on it blocks until something calls Set.
@@ -151,7 +151,7 @@ Namespace WinForms.Wizards.CommonSteps
 
         ''' <summary>This is the base descriptive text used throughout the wizard (at the top)</summary>
         ''' <remarks>
-        '''     overload the private shared string m_strMainDescription
+        '''     returns the protected shared string m_strMainDescription
         ''' </remarks>
         Public Shared ReadOnly Property MainDescription() As String
             Get
@@ -360,7 +360,7 @@ Namespace WinForms.Wizards.CommonSteps
 #End Region
 
 #Region " Overloaded Wizard Methods"
-        ''' <summary>If overload this, set _blnFirstTime to false as the last step</summary>
+        ''' <summary>If overload this, set m_blnFirstTime to false as the last step</summary>
         Public Overridable Sub LoadStep()
             ' An override must clear this flag itself or call the base last. Otherwise the step
             ' keeps reporting a first load.
