@@ -247,7 +247,7 @@ Namespace WinForms.Common
     Public Function FindRows(ByVal strColumn As String, ByVal strCriteria As String) As DataRow()
       Dim aryRows() As DataRow = Nothing
 
-      ' Pick up the underlying datasource from the grid and apply the filter.
+      ' Pick up the underlying datasource from the grid.
       Dim dv As DataView = CType(Me.DataSource, DataView)
 
       ' This test picks between two lookups: for a column that does not hold text, a primary-key
@@ -317,7 +317,7 @@ Namespace WinForms.Common
       ' The column position is looked up once by name, so each loop step reads the cell by index.
       ' Columns(strColumn) returns Nothing for an unknown name. IndexOf then gives -1, and reading
       ' the cell in the loop throws instead of returning Nothing.
-      Dim intColumIndex As Integer = dv.Table.Columns.IndexOf(datRow.Table.Columns(strColumn))
+      Dim intColumnIndex As Integer = dv.Table.Columns.IndexOf(datRow.Table.Columns(strColumn))
 
       ' Find next matching row
       Dim datFoundRow As DataRow = Nothing
@@ -329,7 +329,7 @@ Namespace WinForms.Common
         ' The pattern is strCriteria wrapped in asterisks and passed to the Like extension. No
         ' quote doubling is needed here because no expression string is built. DBNull cells take
         ' part as an empty string through ToString.
-        If dv.Table.Rows(intRow).Item(intColumIndex).ToString().Like("*" & strCriteria & "*") Then
+        If dv.Table.Rows(intRow).Item(intColumnIndex).ToString().Like("*" & strCriteria & "*") Then
           datFoundRow = dv.Table.Rows(intRow)
           Exit For
         End If
@@ -501,7 +501,7 @@ Namespace WinForms.Common
       ' MouseWheel is attached with AddHandler, not through a Handles clause. It stays on the grid
       ' instance present at Load, so if DataGridView1 is later replaced, the Handles clauses move
       ' to the new grid but the wheel zoom does not.
-      AddHandler Me.DataGridView1.MouseWheel, AddressOf K1DataGridView_MouseWheel
+      AddHandler Me.DataGridView1.MouseWheel, AddressOf DataGridView1_MouseWheel
     End Sub
 #End Region
 
@@ -513,7 +513,7 @@ Namespace WinForms.Common
     ''' 12.55 and 14.43, then 16.59 is refused. Zooming out gives 7.17 and 6.24, then 5.42 is
     ''' refused. A size already outside that range can still move back toward it.
     ''' </summary>
-    Private Sub K1DataGridView_MouseWheel(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub DataGridView1_MouseWheel(sender As Object, e As System.Windows.Forms.MouseEventArgs)
 
       Dim sngSize As Single = Me.DataGridView1.Font.Size
       ' Only the sign of Delta counts, so a fast spin with a large Delta still makes a single

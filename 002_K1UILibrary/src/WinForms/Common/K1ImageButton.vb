@@ -208,11 +208,11 @@ Public Class K1ImageButton
         m_objBorderColor = SystemColors.Highlight
         AddHandler Me.GotFocus, AddressOf K1ImageButton_GotFocus
         AddHandler Me.LostFocus, AddressOf K1ImageButton_LostFocus
-        AddHandler Me.MouseDown, AddressOf K1TestButton_MouseDown
-        AddHandler Me.MouseEnter, AddressOf K1Button_MouseEnter
-        AddHandler Me.MouseLeave, AddressOf K1Button_MouseLeave
+        AddHandler Me.MouseDown, AddressOf K1ImageButton_MouseDown
+        AddHandler Me.MouseEnter, AddressOf K1ImageButton_MouseEnter
+        AddHandler Me.MouseLeave, AddressOf K1ImageButton_MouseLeave
         AddHandler Me.MouseMove, AddressOf K1ImageButton_MouseMove
-        AddHandler Me.MouseUp, AddressOf K1TestButton_MouseUp
+        AddHandler Me.MouseUp, AddressOf K1ImageButton_MouseUp
     End Sub
 
     Protected Overrides Sub OnPaintBackground(ByVal pevent As System.Windows.Forms.PaintEventArgs)
@@ -263,14 +263,14 @@ Public Class K1ImageButton
         End If
     End Sub
 
-    Private Sub K1TestButton_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub K1ImageButton_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         If m_blnEnabled AndAlso e.Button = MouseButtons.Left Then
             m_eButtonState = enumButtonState.DOWN
             SetImage(If(m_objImageDown, If(m_objImageOver, m_objImageNorm)))
         End If
     End Sub
 
-    Private Sub K1Button_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub K1ImageButton_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
         If m_blnEnabled Then
             m_eButtonState = enumButtonState.OVER
             SetImage(If(m_objImageOver, m_objImageNorm))
@@ -278,7 +278,7 @@ Public Class K1ImageButton
         End If
     End Sub
 
-    Private Sub K1Button_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub K1ImageButton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
         m_eButtonState = enumButtonState.NORMAL
         SetImage(m_objImageNorm)
         PaintGradient(False)
@@ -291,7 +291,7 @@ Public Class K1ImageButton
         End If
     End Sub
 
-    Private Sub K1TestButton_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub K1ImageButton_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         If m_eButtonState = enumButtonState.DOWN Then
             m_eButtonState = enumButtonState.OVER
             SetImage(If(m_objImageOver, m_objImageNorm))

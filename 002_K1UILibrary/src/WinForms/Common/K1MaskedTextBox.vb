@@ -46,10 +46,10 @@ Public Class K1MaskedTextBox
         AddHandler txtValue.MouseHover, AddressOf txtValue_MouseHover
         AddHandler txtValue.MouseLeave, AddressOf txtValue_MouseLeave
         AddHandler lblExample.Click, AddressOf lblExample_Click
-        AddHandler Me.BackColorChanged, AddressOf MaskTextBox_BackColorChanged
-        AddHandler Me.ForeColorChanged, AddressOf MaskTextBox_ForeColorChanged
-        AddHandler Me.GotFocus, AddressOf MaskTextBox_GotFocus
-        AddHandler Me.Load, AddressOf MaskTextBox_Load
+        AddHandler Me.BackColorChanged, AddressOf K1MaskedTextBox_BackColorChanged
+        AddHandler Me.ForeColorChanged, AddressOf K1MaskedTextBox_ForeColorChanged
+        AddHandler Me.GotFocus, AddressOf K1MaskedTextBox_GotFocus
+        AddHandler Me.Load, AddressOf K1MaskedTextBox_Load
     End Sub
 
 #Region " Custom properties "
@@ -270,23 +270,23 @@ Public Class K1MaskedTextBox
         lblExample.SetBounds(txtValue.Left + intBorder + 1, txtValue.Top + intBorder, txtValue.Width - 2 * intBorder - 1, txtValue.Height - 2 * intBorder)
     End Sub
 
-    Private Sub MaskTextBox_BackColorChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub K1MaskedTextBox_BackColorChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         txtValue.BackColor = Me.BackColor
         lblExample.BackColor = Me.BackColor
     End Sub
 
-    Private Sub MaskTextBox_ForeColorChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub K1MaskedTextBox_ForeColorChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         txtValue.ForeColor = Me.ForeColor
     End Sub
     Private Sub lblExample_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         txtValue.Focus()
     End Sub
 
-    Private Sub MaskTextBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub K1MaskedTextBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
         txtValue.Focus()
     End Sub
 
-    Private Sub MaskTextBox_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub K1MaskedTextBox_Load(ByVal sender As Object, ByVal e As System.EventArgs)
         txtValue_Resize(txtValue, e)
         ShowExample()
     End Sub

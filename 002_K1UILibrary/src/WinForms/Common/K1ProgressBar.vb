@@ -84,8 +84,7 @@ Namespace WinForms.Common
         ''' </summary>
         Private WithEvents m_objTimer As Timer
         ''' <summary>
-        ''' Padding added on each side of a shape, both in the shape count and in the invalidation
-        ''' rectangle.
+        ''' Padding added on each side of a shape, in the shape count and the shapes' positions.
         ''' </summary>
         Private Const SIZE_INCR As Integer = 2
         ''' <summary>
@@ -425,7 +424,7 @@ Namespace WinForms.Common
         End Sub
 
         ' Summary:
-        '     Draws each of the individual elements from the start to current cycle position
+        '     Draws each of the individual elements from the first up to Value
         '     within the seupplied graphic object.
         Private Sub DrawIncrementalBar(ByVal objGraphic As Graphics)
             Dim objPoint As Point

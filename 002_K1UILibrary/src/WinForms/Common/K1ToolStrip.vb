@@ -18,28 +18,28 @@ Public Class K1ToolStrip
   ''' </summary>
   Public Property ColorBegin() As System.Drawing.Color
     Get
-      Return DirectCast(m_objColorTable, K1ColorTable).ColorBegin
+      Return m_objColorTable.ColorBegin
     End Get
     Set(ByVal value As System.Drawing.Color)
-      DirectCast(m_objColorTable, K1ColorTable).ColorBegin = value
+      m_objColorTable.ColorBegin = value
     End Set
   End Property
 
   Public Property ColorMiddle() As System.Drawing.Color
     Get
-      Return DirectCast(m_objColorTable, K1ColorTable).ColorMiddle
+      Return m_objColorTable.ColorMiddle
     End Get
     Set(ByVal value As System.Drawing.Color)
-      DirectCast(m_objColorTable, K1ColorTable).ColorMiddle = value
+      m_objColorTable.ColorMiddle = value
     End Set
   End Property
 
   Public Property ColorEnd() As System.Drawing.Color
     Get
-      Return DirectCast(m_objColorTable, K1ColorTable).ColorEnd
+      Return m_objColorTable.ColorEnd
     End Get
     Set(ByVal value As System.Drawing.Color)
-      DirectCast(m_objColorTable, K1ColorTable).ColorEnd = value
+      m_objColorTable.ColorEnd = value
     End Set
   End Property
 
@@ -52,9 +52,9 @@ Public Class K1ToolStrip
     ' below.
     Me.Renderer = m_objRenderer
 
-    ' Create our new Color renderer, and out Gradient color fill draw renderer.
+    ' Create our new Color table, and the renderer that paints the strip with it.
     m_objColorTable = New K1ColorTable
-    m_objRenderer = New K1Renderer(DirectCast(m_objColorTable, K1ColorTable))
+    m_objRenderer = New K1Renderer(m_objColorTable)
     MyBase.Renderer = m_objRenderer
   End Sub
 
