@@ -1,7 +1,6 @@
 Imports System.ComponentModel
 Imports K1UILibrary.WinForms.DelayedEvents
 Imports K1Library.Extensions
-Imports K1UILibrary.Extensions
 
 Imports System.ComponentModel.Design
 

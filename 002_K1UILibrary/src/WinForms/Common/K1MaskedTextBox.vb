@@ -1,5 +1,4 @@
 Imports K1Library.Misc.Validation
-Imports K1Library.Misc.Converter
 
 Namespace WinForms.Common
 

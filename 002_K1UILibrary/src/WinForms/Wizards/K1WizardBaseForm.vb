@@ -1,7 +1,6 @@
 Imports K1UILibrary.WinForms.Wizards.CommonSteps
 Imports System.ComponentModel
 Imports K1UILibrary.WinForms.Properties
-Imports K1UILibrary.WinForms.Enums
 Imports K1UILibrary.WinForms.Utility
 
 Namespace WinForms.Wizards
