@@ -255,15 +255,9 @@ Class clsEncryption
 
   End Function
 
-  Private Function GetLittleEndianBytesFromString(ByVal strText As String) As Byte()
-    'get the UTF-16LE bytes of the text
-    Return System.Text.Encoding.Unicode.GetBytes(strText)
-  End Function
-
   Private Function GetLittleEndianBytesFromStringAllowNothing(ByVal strText As String) As Byte()
-    'as GetLittleEndianBytesFromString; Nothing gives an empty array
-    If strText Is Nothing Then Return New Byte() {}
-    Return GetLittleEndianBytesFromString(strText)
+    'get the UTF-16LE bytes of the text; Nothing gives an empty array
+    Return System.Text.Encoding.Unicode.GetBytes(If(strText, ""))
   End Function
 
   Private Function GetStringFromLittleEndianBytes(ByVal arrBytes() As Byte) As String

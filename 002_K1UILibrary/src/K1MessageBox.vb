@@ -145,7 +145,6 @@ Public Class K1MessageBox
                                           ByVal objAlign As System.Drawing.ContentAlignment, _
                                           Optional ByVal objFont As Font = Nothing) As enumMsgResult
         Dim objMsgBox As K1MessageBox
-        Dim eDialogResult As DialogResult
 
         If objFont Is Nothing Then
             ' A default font is used when the caller passes none.
@@ -159,7 +158,14 @@ Public Class K1MessageBox
                                      strLogFile, _
                                      objAlign, _
                                      objFont)
-        eDialogResult = objMsgBox.ShowDialog
+        Return ShowAndAnswer(objMsgBox)
+    End Function
+
+    ''' <summary>
+    ''' Shows the box, disposes it once answered and returns the button it recorded.
+    ''' </summary>
+    Friend Shared Function ShowAndAnswer(ByVal objMsgBox As K1MessageBox) As enumMsgResult
+        Dim eDialogResult As DialogResult = objMsgBox.ShowDialog
         objMsgBox.Dispose()
         ' Result is still 0 when no button handler ran, for example when the dialog is closed by
         ' Escape or from the window. Both enums start at 1, so 0 means no choice was recorded, and

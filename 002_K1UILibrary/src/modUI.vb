@@ -34,10 +34,7 @@ Public Module modUI
     Dim objMsgBox As New K1MessageBox(strMessage, eType, strLogFile, objAlign, strDetails)
     ' ShowDialog blocks until the box closes; the answer is the button the box recorded, or its
     ' DialogResult when it was closed without one.
-    Dim eDialogResult As DialogResult = objMsgBox.ShowDialog
-    objMsgBox.Dispose()
-    If objMsgBox.Result = 0 Then Return CType(eDialogResult, K1MessageBox.enumMsgResult)
-    Return objMsgBox.Result
+    Return K1MessageBox.ShowAndAnswer(objMsgBox)
   End Function
 
   Public Function K1MsgBox(ByVal strMessage As String, ByVal eType As K1MessageBox.enumMsgType, ByVal strTitle As String, ByVal strLogFile As String, ByVal objAlign As System.Drawing.ContentAlignment, Optional ByVal strDetails As String = Nothing) As K1MessageBox.enumMsgResult
@@ -48,10 +45,7 @@ Public Module modUI
     Dim objMsgBox As New K1MessageBox(strMessage, eType, strLogFile, objAlign, strDetails)
     ' Unlike the other overload, this one sets the caption before showing.
     objMsgBox.Text = strTitle
-    Dim eDialogResult As DialogResult = objMsgBox.ShowDialog
-    objMsgBox.Dispose()
-    If objMsgBox.Result = 0 Then Return CType(eDialogResult, K1MessageBox.enumMsgResult)
-    Return objMsgBox.Result
+    Return K1MessageBox.ShowAndAnswer(objMsgBox)
   End Function
 
   ''' <summary>

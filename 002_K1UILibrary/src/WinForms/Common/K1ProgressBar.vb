@@ -502,9 +502,7 @@ Namespace WinForms.Common
 
                     Case enumElementStyle.SOLID
                         'one block over the places of the first Value shapes
-                        Using objBrush As New SolidBrush(objColor)
-                            objGraphic.FillRectangle(objBrush, objSpan)
-                        End Using
+                        DrawShape(objGraphic, Me.m_eShapeToDraw, objSpan.X, objSpan.Y, objSpan.Width, objSpan.Height, objColor)
 
                     Case enumElementStyle.SLIDER
                         'only the shape at Value

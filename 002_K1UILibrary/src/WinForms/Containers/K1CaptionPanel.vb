@@ -8,7 +8,7 @@ Namespace WinForms.Containers
 ''' State; a CLOSE utility box in the caption hides the panel.
 ''' </summary>
 Public Class K1CaptionPanel
-  Inherits Panel
+  Inherits K1BufferPanel
   Implements ISupportInitialize
 
   Public Enum enumSTATE
@@ -61,8 +61,6 @@ Public Class K1CaptionPanel
   Private WithEvents m_objTimer As New System.Windows.Forms.Timer
 
   Public Sub New()
-    Me.DoubleBuffered = True
-    Me.ResizeRedraw = True
     m_objTimer.Interval = 25
   End Sub
 

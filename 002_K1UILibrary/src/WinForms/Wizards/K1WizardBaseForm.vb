@@ -674,7 +674,6 @@ Public Class K1WizardBaseForm
 
     Private Sub K1WizardBaseForm_Load(sender As Object, e As System.EventArgs) Handles Me.Load
         Helper.FixFormHistroy(Me)
-        If Me.m_objWizardJobHandler Is Nothing Then Me.m_objWizardJobHandler = Me.LoadJobHandler()
         AddHandler Me.ShowLoginChanged, AddressOf Me.ShowLogoutChanged
 
         ' These replace the colours set in the designer, so the header and content show plain
