@@ -54,8 +54,7 @@ Public Class K1BaseFormTests
             Assert.Equal(0, objForm.TitleBar.Top)
             Assert.Equal(objForm.TitleBar.Bottom, objForm.Content.Top)
             objForm.Content.Visible = False
-            Using objBitmap As New Bitmap(objForm.Width, objForm.Height)
-                objForm.DrawToBitmap(objBitmap, New Rectangle(Point.Empty, objBitmap.Size))
+            Using objBitmap As Bitmap = K1CornerPanelTests.PaintOf(objForm)
                 Assert.Equal(Color.Red.ToArgb(), objBitmap.GetPixel(150, 150).ToArgb())
             End Using
         End Using
@@ -91,12 +90,7 @@ Public Class K1BaseFormTests
         Dim objThread As New Threading.Thread(AddressOf objForm.InvokeClose)
         objThread.Start()
         objThread.Join()
-        For intWait As Integer = 1 To 50
-            Application.DoEvents()
-            If objForm.IsDisposed Then Exit For
-            Threading.Thread.Sleep(20)
-        Next
-        Assert.True(objForm.IsDisposed)
+        K1WizardBaseFormTests.Pump(Function() objForm.IsDisposed)
     End Sub
 
 End Class

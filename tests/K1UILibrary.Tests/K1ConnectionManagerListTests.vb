@@ -1,7 +1,6 @@
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
-Imports System.Reflection
 Imports K1UILibrary.WinForms.Forms
 
 ''' <summary>
@@ -35,7 +34,7 @@ Public Class K1ConnectionManagerListTests
     Directory.Delete(m_strFolder, True)
   End Sub
 
-  Private Shared Function FreePort() As Integer
+  Friend Shared Function FreePort() As Integer
     Dim objListener As New TcpListener(IPAddress.Loopback, 0)
     objListener.Start()
     FreePort = DirectCast(objListener.LocalEndpoint, IPEndPoint).Port
@@ -92,29 +91,6 @@ Public Class K1ConnectionManagerListTests
     Start("mono", """" & strExe & """ " & strAddress & ":" & m_intPort & " Sales").StandardOutput.ReadLine()
   End Sub
 
-  Private Shared Function Find(Of T As Control)(ByVal objList As Form, ByVal strName As String) As T
-    Return DirectCast(objList.Controls.Find(strName, True)(0), T)
-  End Function
-
-  Private Shared Function Rows(ByVal objList As Form) As String()
-    Return Find(Of K1UILibrary.WinForms.Common.K1DataGrid)(objList, "dgList").DataGridView.Rows.Cast(Of DataGridViewRow).Select(Function(objRow) CStr(objRow.Cells(0).Value)).ToArray()
-  End Function
-
-  ''' <summary>
-  ''' Clicks (or double-clicks) a row with the mouse, as ClickRow in K1SystemListTests.
-  ''' </summary>
-  Private Shared Sub ClickRow(ByVal objList As Form, ByVal intRow As Integer, ByVal blnDouble As Boolean)
-    Dim objGrid As DataGridView = Find(Of K1UILibrary.WinForms.Common.K1DataGrid)(objList, "dgList").DataGridView
-    Dim objCell As Rectangle = objGrid.GetCellDisplayRectangle(0, intRow, False)
-    Dim objArgs As New MouseEventArgs(MouseButtons.Left, 1, objCell.X + 5, objCell.Y + 5, 0)
-
-    Cursor.Position = objGrid.PointToScreen(objArgs.Location)
-    For Each strMethod As String In {"OnMouseDown", "OnMouseClick", "OnMouseUp"}
-      GetType(DataGridView).GetMethod(strMethod, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(objGrid, {objArgs})
-    Next
-    If blnDouble Then GetType(DataGridView).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(objGrid, {EventArgs.Empty})
-  End Sub
-
   ''' <summary>
   ''' Shows the list modally; once objReady holds (by default: the info panel is hidden, 20 s at most)
   ''' runs objAct; half a second later notes whether the info panel shows (m_blnInfoShown), closes the
@@ -135,7 +111,7 @@ Public Class K1ConnectionManagerListTests
                                   ElseIf intTicks = 5 Then
                                     objTimer.Stop()
                                     m_blnInfoShown = Find(Of Panel)(objList, "panInfo").Visible
-                                    arrRows = Rows(objList)
+                                    arrRows = K1SystemListTests.Rows(objList)
                                     objList.Close()
                                   End If
                                 End Sub
@@ -154,10 +130,10 @@ Public Class K1ConnectionManagerListTests
     Dim strClicked As String = Nothing
 
     Assert.Null(ShowList(objList, Sub()
-                                    arrListed = Rows(objList)
-                                    ClickRow(objList, 1, False)
+                                    arrListed = K1SystemListTests.Rows(objList)
+                                    K1SystemListTests.ClickRow(objList, 1, False)
                                     strClicked = objList.ServerName
-                                    ClickRow(objList, 0, True)
+                                    K1SystemListTests.ClickRow(objList, 0, True)
                                   End Sub))
     Assert.Equal({"127.0.0.2", "127.0.0.3"}, arrListed.OrderBy(Function(strServer) strServer))
     Assert.Equal(arrListed(1), strClicked)
@@ -209,7 +185,7 @@ Public Class K1ConnectionManagerListTests
                                                   Dim objWriter As New StreamWriter(objCall.Result.GetStream())
                                                   objWriter.WriteLine("Sales")
                                                   objWriter.Flush()
-                                                End Sub, Function() objCall.IsCompleted AndAlso Rows(objList).Length = 1)
+                                                End Sub, Function() objCall.IsCompleted AndAlso K1SystemListTests.Rows(objList).Length = 1)
     objCall.Result.Close()
     objSlow.Stop()
     Assert.Equal({True, False}, arrShown)

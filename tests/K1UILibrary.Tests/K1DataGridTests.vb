@@ -1,5 +1,4 @@
 Imports System.Data
-Imports System.Reflection
 Imports K1UILibrary.WinForms.Common
 
 ''' <summary>
@@ -38,16 +37,14 @@ Public Class K1DataGridTests
 
   ' Keys and wheel steps go to the inner grid, as the user's would.
   Private Sub TypeKeys(ByVal strKeys As String)
-    Dim objMethod As MethodInfo = GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance)
     For Each chrKey As Char In strKeys
-      objMethod.Invoke(m_objGrid.DataGridView, {New KeyPressEventArgs(chrKey)})
+      Press(m_objGrid.DataGridView, "OnKeyPress", New KeyPressEventArgs(chrKey))
     Next
   End Sub
 
   Private Sub Wheel(ByVal intDelta As Integer, ByVal intTimes As Integer)
-    Dim objMethod As MethodInfo = GetType(Control).GetMethod("OnMouseWheel", BindingFlags.NonPublic Or BindingFlags.Instance)
     For intStep As Integer = 1 To intTimes
-      objMethod.Invoke(m_objGrid.DataGridView, {New MouseEventArgs(MouseButtons.None, 0, 10, 10, intDelta)})
+      Press(m_objGrid.DataGridView, "OnMouseWheel", New MouseEventArgs(MouseButtons.None, 0, 10, 10, intDelta))
     Next
   End Sub
 

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports K1UILibrary.WinForms.Common
 
 Public Class K1MaskedTextBoxTests
@@ -34,8 +33,7 @@ Public Class K1MaskedTextBoxTests
             Assert.True(objBox.ValidValue)
             Assert.Equal(8, objBox.TextLength)
 
-            Dim objOnKeyDown As MethodInfo = GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance)
-            objOnKeyDown.Invoke(Part(objBox, "txtValue"), New Object() {New KeyEventArgs(Keys.A)})
+            Press(Part(objBox, "txtValue"), "OnKeyDown", New KeyEventArgs(Keys.A))
             Assert.Equal(1, intKeys)
         End Using
     End Sub

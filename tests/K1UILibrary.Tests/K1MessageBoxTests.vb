@@ -21,12 +21,8 @@ Public Class K1MessageBoxTests
         End Using
     End Function
 
-    Private Shared Function Find(ByVal objBox As Form, ByVal strName As String) As Control
-        Return objBox.Controls.Find(strName, True)(0)
-    End Function
-
     Private Shared Function VisibleButtons(ByVal objBox As Form) As String
-        Return String.Join(",", s_strButtons.Where(Function(strName) Find(objBox, strName).Visible))
+        Return String.Join(",", s_strButtons.Where(Function(strName) Find(Of Control)(objBox, strName).Visible))
     End Function
 
     <Theory>
@@ -41,7 +37,7 @@ Public Class K1MessageBoxTests
         Dim eResult = WithBox(Function() modUI.K1MsgBox("Question?", eType),
                               Sub(objBox)
                                   strSeen = VisibleButtons(objBox)
-                                  DirectCast(Find(objBox, strPress), Button).PerformClick()
+                                  DirectCast(Find(Of Control)(objBox, strPress), Button).PerformClick()
                               End Sub)
         Assert.Equal(strVisible, strSeen)
         Assert.Equal(eExpected, eResult)
@@ -57,7 +53,7 @@ Public Class K1MessageBoxTests
                 End Function,
                 Sub(objBox)
                     strSeen = VisibleButtons(objBox)
-                    strText = Find(objBox, "lblMessage").Text
+                    strText = Find(Of Control)(objBox, "lblMessage").Text
                     DirectCast(objBox.AcceptButton, Button).PerformClick()
                 End Sub)
         Assert.Equal("btnOK", strSeen)
@@ -70,7 +66,7 @@ Public Class K1MessageBoxTests
         Dim intNeeded, intShown As Integer
         WithBox(Function() modUI.K1MsgBox(strText),
                 Sub(objBox)
-                    Dim objLabel As Control = Find(objBox, "lblMessage")
+                    Dim objLabel As Control = Find(Of Control)(objBox, "lblMessage")
                     intNeeded = TextRenderer.MeasureText(strText, objLabel.Font, objLabel.Size, TextFormatFlags.WordBreak).Height
                     intShown = Math.Min(objLabel.Height, objLabel.Parent.ClientSize.Height - objLabel.Top)
                     objBox.Close()
@@ -83,7 +79,7 @@ Public Class K1MessageBoxTests
         Dim intHeights(3) As Integer
         WithBox(Function() modUI.K1MsgBox("Message", K1MessageBox.enumMsgType.OK, Nothing, ContentAlignment.MiddleLeft, "The details"),
                 Sub(objBox)
-                    Dim objPanel = DirectCast(Find(objBox, "panDetails"), K1UILibrary.WinForms.Containers.K1CaptionPanel)
+                    Dim objPanel = DirectCast(Find(Of Control)(objBox, "panDetails"), K1UILibrary.WinForms.Containers.K1CaptionPanel)
                     For intWait As Integer = 1 To 40
                         Application.DoEvents()
                         Threading.Thread.Sleep(25)
@@ -93,7 +89,7 @@ Public Class K1MessageBoxTests
                     objPanel.UseAnimation = False
                     objPanel.State = K1UILibrary.WinForms.Containers.K1CaptionPanel.enumSTATE.COLLAPSED
                     intHeights(2) = objBox.Height + objPanel.ExpandedSize.Height - objPanel.CollapsedSize.Height
-                    intHeights(3) = Find(objBox, "lblDetails").Height
+                    intHeights(3) = Find(Of Control)(objBox, "lblDetails").Height
                     objBox.Close()
                 End Sub)
         Assert.Equal(0, intHeights(0))
@@ -103,7 +99,7 @@ Public Class K1MessageBoxTests
         Dim blnVisible As Boolean = True
         WithBox(Function() modUI.K1MsgBox("Message"),
                 Sub(objBox)
-                    blnVisible = Find(objBox, "panDetails").Visible
+                    blnVisible = Find(Of Control)(objBox, "panDetails").Visible
                     objBox.Close()
                 End Sub)
         Assert.False(blnVisible)
@@ -119,7 +115,7 @@ Public Class K1MessageBoxTests
                     objBox.KeyDownEvent(objBox, New KeyEventArgs(Keys.Control Or Keys.C))
                     strCopied(0) = Clipboard.GetText()
                     Clipboard.SetText("-")
-                    Find(objBox, "lblMessage").ContextMenuStrip.Items(0).PerformClick()
+                    Find(Of Control)(objBox, "lblMessage").ContextMenuStrip.Items(0).PerformClick()
                     strCopied(1) = Clipboard.GetText()
                     objBox.Close()
                 End Sub)

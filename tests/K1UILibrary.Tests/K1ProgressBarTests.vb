@@ -18,8 +18,7 @@ Public Class K1ProgressBarTests
 
     ' Which of the three shape places are painted in ForeColor, e.g. "110".
     Private Shared Function Lit(ByVal objBar As K1ProgressBar) As String
-        Using objBitmap As New Bitmap(objBar.Width, objBar.Height)
-            objBar.DrawToBitmap(objBitmap, New Rectangle(0, 0, objBar.Width, objBar.Height))
+        Using objBitmap As Bitmap = K1CornerPanelTests.PaintOf(objBar)
             Return String.Concat(From x In {7, 23, 39} Select If(objBitmap.GetPixel(x, 5).ToArgb() = Color.Red.ToArgb(), "1", "0"))
         End Using
     End Function

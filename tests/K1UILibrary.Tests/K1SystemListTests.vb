@@ -1,7 +1,5 @@
 Imports System.IO
-Imports System.Net
 Imports System.Net.Sockets
-Imports System.Reflection
 Imports K1LIC.K1Library.Connection
 Imports K1UILibrary.WinForms.Forms
 Imports Access = K1Library.K1ConnectionManager.IConnectionManagerAccessType
@@ -48,10 +46,10 @@ Public Class K1SystemListTests
   End Sub
 
   Private Shared Function Grid(ByVal objList As Form) As DataGridView
-    Return DirectCast(objList.Controls.Find("dgList", True)(0), K1UILibrary.WinForms.Common.K1DataGrid).DataGridView
+    Return Find(Of K1UILibrary.WinForms.Common.K1DataGrid)(objList, "dgList").DataGridView
   End Function
 
-  Private Shared Function Rows(ByVal objList As Form) As String()
+  Friend Shared Function Rows(ByVal objList As Form) As String()
     Return Grid(objList).Rows.Cast(Of DataGridViewRow).Select(Function(objRow) CStr(objRow.Cells(0).Value)).ToArray()
   End Function
 
@@ -59,16 +57,16 @@ Public Class K1SystemListTests
   ''' Points at a row of the list and presses and releases the mouse there, as the user's click; for a
   ''' double-click the grid then reads the pointer's position, as Mono's does.
   ''' </summary>
-  Private Shared Sub ClickRow(ByVal objList As Form, ByVal intRow As Integer, ByVal blnDouble As Boolean)
+  Friend Shared Sub ClickRow(ByVal objList As Form, ByVal intRow As Integer, ByVal blnDouble As Boolean)
     Dim objGrid As DataGridView = Grid(objList)
     Dim objCell As Rectangle = objGrid.GetCellDisplayRectangle(0, intRow, False)
     Dim objArgs As New MouseEventArgs(MouseButtons.Left, 1, objCell.X + 5, objCell.Y + 5, 0)
 
     Cursor.Position = objGrid.PointToScreen(objArgs.Location)
     For Each strMethod As String In {"OnMouseDown", "OnMouseClick", "OnMouseUp"}
-      GetType(DataGridView).GetMethod(strMethod, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(objGrid, {objArgs})
+      Press(objGrid, strMethod, objArgs)
     Next
-    If blnDouble Then GetType(DataGridView).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(objGrid, {EventArgs.Empty})
+    If blnDouble Then Press(objGrid, "OnDoubleClick", EventArgs.Empty)
   End Sub
 
   ''' <summary>
@@ -142,11 +140,7 @@ Public Class K1SystemListTests
     Assert.Equal({"One", "Two"}, ConnectionManager.GetAvailableSystems("localhost"))
     Assert.Equal({"One", "Two"}, ConnectionManager.GetGatewayAvailableSystems())
 
-    Dim objListener As New TcpListener(IPAddress.Loopback, 0)
-    objListener.Start()
-    Dim intFree As Integer = DirectCast(objListener.LocalEndpoint, IPEndPoint).Port
-    objListener.Stop()
-    Assert.ThrowsAny(Of SocketException)(Function() ConnectionManager.GetAvailableSystems("localhost:" & intFree))
+    Assert.ThrowsAny(Of SocketException)(Function() ConnectionManager.GetAvailableSystems("localhost:" & K1ConnectionManagerListTests.FreePort()))
   End Sub
 
 End Class

@@ -42,10 +42,9 @@ Public Class K1TitleBarTests
             objForm.Show()
             Application.DoEvents()
             ' Under Mono the bar gets the double-click on the title, which is disabled while maximised.
-            Dim objDoubleClick = GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            objDoubleClick.Invoke(objForm.TitleBar, {EventArgs.Empty})
+            Press(objForm.TitleBar, "OnDoubleClick", EventArgs.Empty)
             Assert.Equal(Screen.FromControl(objForm).WorkingArea, objForm.Bounds)
-            objDoubleClick.Invoke(objForm.TitleBar, {EventArgs.Empty})
+            Press(objForm.TitleBar, "OnDoubleClick", EventArgs.Empty)
             Assert.Equal(New Rectangle(50, 50, 300, 200), objForm.Bounds)
         End Using
     End Sub

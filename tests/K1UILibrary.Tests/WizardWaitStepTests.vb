@@ -41,8 +41,7 @@ Public Class WizardWaitStepTests
             Dim objBar As Control = objWait.Controls("K1ProgressBar1")
             Dim colSeen As New HashSet(Of String)
             K1WizardBaseFormTests.Pump(Function()
-                                           Using objBitmap As New Bitmap(objBar.Width, objBar.Height)
-                                               objBar.DrawToBitmap(objBitmap, New Rectangle(Point.Empty, objBitmap.Size))
+                                           Using objBitmap As Bitmap = K1CornerPanelTests.PaintOf(objBar)
                                                colSeen.Add(String.Concat(From x In Enumerable.Range(0, objBar.Width \ 4) Select s = objBitmap.GetPixel(x * 4, 5).ToArgb().ToString()))
                                            End Using
                                            Return colSeen.Count > 2
